@@ -172,9 +172,9 @@ Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Dim mExePath As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
-        ' CodeBase is a URI, so GetDirectoryName returns a path starting with "file:\"; removing
-        ' that prefix leaves a plain folder path for the INI file.
-        mExePath = mExePath.Replace("file:\", "")
+        ' CodeBase is a URI, so GetDirectoryName returns a path starting with "file:\" on Windows
+        ' and "file:" under Mono; removing that prefix leaves a plain folder path for the INI file.
+        mExePath = mExePath.Replace("file:\", "").Replace("file:", "")
 
         mConfigPathAndName = mExePath & "\" & mConfigName
 
@@ -237,6 +237,37 @@ Public Class Form1
             pnlCommands.Controls.Add(btAdv1)
         Next
 
+    End Sub
+    ''' <summary>
+    ''' A root with sub-commands lists them in pnlSubCommands; one without opens its own screen.
+    ''' </summary>
+    Private Sub ComandoButtonAdv1_Click(sender As Object, e As EventArgs)
+        Dim oButton As Syncfusion.Windows.Forms.ButtonAdv = sender
+        Dim comandos As New Comandos
+        Dim subComandos As List(Of Comando) = comandos(oButton.Tag.ToString)
+        If subComandos.Count = 0 Then
+            OnComandoSelected(oButton.Tag.ToString)
+            Exit Sub
+        End If
+        For i As Integer = pnlSubCommands.Controls.Count - 1 To 0 Step -1
+            If pnlSubCommands.Controls(i) IsNot btBase Then pnlSubCommands.Controls(i).Dispose()
+        Next
+        For Each cmd As Comando In subComandos
+            Dim btSub As New Syncfusion.Windows.Forms.ButtonAdv
+            btSub.BackColor = btBase.BackColor
+            btSub.FlatAppearance.BorderSize = 0
+            btSub.FlatStyle = btBase.FlatStyle
+            btSub.Font = btBase.Font
+            btSub.TextAlign = btBase.TextAlign
+            btSub.Location = New System.Drawing.Point(0, (pnlSubCommands.Controls.Count - 1) * btBase.Height)
+            btSub.Size = btBase.Size
+            btSub.Name = cmd.Name
+            btSub.Tag = cmd.Id
+            btSub.Text = cmd.Caption
+            AddHandler btSub.Click, AddressOf SubComandoButtonAdv_Click
+            pnlSubCommands.Controls.Add(btSub)
+        Next
+        pnlSubCommands.Visible = True
     End Sub
     Private Sub SubComandoButtonAdv_Click(sender As Object, e As EventArgs)
 

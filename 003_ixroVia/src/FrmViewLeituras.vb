@@ -56,7 +56,7 @@ Public Class FrmViewLeituras
             ' midnight on 19-08.
             Dim sDesde As String = Me.dtpDesde.Value.ToString("yyyy/MM/dd")
             Dim mSQL As String = "[DataHora] >= CONVERT(DATETIME, '" & sDesde & "', 102)"
-            Dim myTable As DataTable = garvaRen2020.HelpDb.Pick5DocCabGenericGet(mSQL, "Pic_Id")
+            Dim myTable As DataTable = isiKernel2020.HelpDb.Pick5DocCabGenericGet(mSQL, "Pic_Id")
             Dim dt3 As DataTable = SysOperationsCommandsGet()
             Dim dt4 As DataTable = SysOperationsStatusGet()
             Dim dt5 As DataTable = NextTiposTerceiroGet()
@@ -239,7 +239,7 @@ Public Class FrmViewLeituras
                     ' grid is not reloaded.
                     For Each itm As SelectedRecord In Me.gridGroupingControl1.Table.SelectedRecords
                         mRecord = itm.Record.GetValue("Pic_Id").ToString
-                        garvaRen2020.HelpDb.Pick5DocDelete(mRecord)
+                        isiKernel2020.HelpDb.Pick5DocDelete(mRecord)
                     Next
                     'Reload
                     GridDiagBuild()

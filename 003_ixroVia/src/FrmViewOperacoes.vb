@@ -1,7 +1,7 @@
 Imports Syncfusion.Grouping
 Imports Syncfusion.Windows.Forms.Grid
 Imports Syncfusion.Windows.Forms.Grid.Grouping
-Imports ixtaDex
+Imports isiKernel2020
 
 Public Class FrmViewOperacoes
     Sub New()
@@ -176,7 +176,7 @@ Public Class FrmViewOperacoes
                         Dim _par = rec.Record.GetValue("Id")
 
                         Int32.TryParse(_par.ToString, id)
-                        ixtaDex.HelpDb.ServiceOperationDeleteById(id)
+                        isiKernel2020.HelpDb.ServiceOperationDeleteById(id)
                     Next
 
                     ' The grid is rebuilt so the deleted operations disappear and the date filter

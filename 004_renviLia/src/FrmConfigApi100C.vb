@@ -1,5 +1,4 @@
-Imports garvaRen2020
-Imports garvaRen2020.Utils
+Imports isiKernel2020
 Public Class FrmConfigApi100C
     Private Const SageConf_Bisiness_win = "Business.win"
     Private Const SageConf_100c_win = "100c.win"

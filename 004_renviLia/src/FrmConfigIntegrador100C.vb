@@ -1,7 +1,7 @@
 Public Class FrmConfigIntegrador100C
     Dim mloading As Boolean = False
     Dim mConfigFile As String = String.Empty
-    Dim mIsiIni As ixtaDex.IniFile = Nothing
+    Dim mIsiIni As isiKernel2020.IniFile = Nothing
     ''' <summary>
     ''' No parameterless constructor exists, so every caller must supply the configuration file
     ''' path.
@@ -15,7 +15,7 @@ Public Class FrmConfigIntegrador100C
         '
         ' Instanciar a classe 
         '
-        mIsiIni = New ixtaDex.IniFile(mConfigFile)
+        mIsiIni = New isiKernel2020.IniFile(mConfigFile)
 
     End Sub
 
