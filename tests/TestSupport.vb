@@ -1,0 +1,76 @@
+Imports System.Drawing
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the program's windows as a user would: pumps their messages and answers the message
+''' boxes they open.
+''' </summary>
+Public Module TestSupport
+    Public Sub Pump(Optional ByVal times As Integer = 5)
+        For i As Integer = 1 To times
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the button captioned answer on the next message box, and gives back its text.
+    ''' </summary>
+    Public Function Answering(ByVal answer As String, ByVal action As Action) As String
+        Dim seen As String = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   Dim b As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = answer)
+                                   If b IsNot Nothing AndAlso f.Modal Then
+                                       seen = String.Join(" ", AllControls(f).OfType(Of Label)().Select(Function(l) l.Text)) & f.Text
+                                       t.Stop()
+                                       b.PerformClick()
+                                       Return
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        action()
+        t.Stop()
+        Return seen
+    End Function
+
+    Public Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    Public Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return AllControls(parent).OfType(Of T)().First(Function(x) x.Name = name)
+    End Function
+
+    Public ReadOnly Property ConnectionString As String
+        Get
+            Dim ini As New isiKernel2020.IniFile(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dalleNo.INI"))
+            Return String.Format("data source={0};initial catalog={1};user id={2};password={3};", ini.Read("Servidor", "Ligação"), ini.Read("Basedados", "Ligação"), ini.Read("Utilizador", "Ligação"), ini.Read("PassWord", "Ligação"))
+        End Get
+    End Property
+
+    Public Function Scalar(ByVal sql As String) As Object
+        Using cn As New SqlClient.SqlConnection(ConnectionString)
+            cn.Open()
+            Return New SqlClient.SqlCommand(sql, cn).ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Form1 as the program starts it: created, shown, loaded.
+    ''' </summary>
+    Public Function StartMainForm() As dalleNo.Form1
+        Dim f As New dalleNo.Form1
+        f.Show()
+        Pump()
+        Return f
+    End Function
+
+    Public Sub Click(ByVal parent As Control, ByVal text As String)
+        AllControls(parent).OfType(Of Button)().First(Function(b) b.Text = text AndAlso b.Visible).PerformClick()
+        Pump()
+    End Sub
+End Module
