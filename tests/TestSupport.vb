@@ -24,7 +24,9 @@ Public Module TestSupport
                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                    Dim b As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = answer)
                                    If b IsNot Nothing AndAlso f.Modal Then
-                                       seen = String.Join(" ", AllControls(f).OfType(Of Label)().Select(Function(l) l.Text)) & f.Text
+                                       ' Mono draws a message box's text itself and keeps it in a field.
+                                       Dim texts = f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))
+                                       seen = String.Join(" ", texts.Concat(AllControls(f).OfType(Of Label)().Select(Function(l) l.Text))) & " " & f.Text
                                        t.Stop()
                                        b.PerformClick()
                                        Return
