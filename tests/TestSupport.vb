@@ -17,13 +17,16 @@ Public Module TestSupport
     ''' <summary>
     ''' Clicks the button captioned answer on the next message box, and gives back its text.
     ''' </summary>
+    Private ReadOnly mAnswered As New HashSet(Of Form)
+
     Public Function Answering(ByVal answer As String, ByVal action As Action) As String
         Dim seen As String = Nothing
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                    Dim b As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text = answer)
-                                   If b IsNot Nothing AndAlso f.Modal Then
+                                   If b IsNot Nothing AndAlso f.Modal AndAlso f.Visible AndAlso Not mAnswered.Contains(f) Then
+                                       mAnswered.Add(f)
                                        ' Mono draws a message box's text itself and keeps it in a field.
                                        Dim texts = f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))
                                        seen = String.Join(" ", texts.Concat(AllControls(f).OfType(Of Label)().Select(Function(l) l.Text))) & " " & f.Text

@@ -77,13 +77,12 @@ Public Class FrmConfigSqlServer
 
             Dim vConnString As String = ""
 
-            vConnString = vConnString + "Provider=sqloledb;"
             vConnString = vConnString + "Data Source=" & server & ";"
             vConnString = vConnString + "Initial catalog=;"
             vConnString = vConnString + "User Id=" & username & ";"
             vConnString = vConnString + "Password=" & password & ";"
 
-            Dim vConnection As New System.Data.OleDb.OleDbConnection(vConnString)
+            Dim vConnection As New SqlConnection(vConnString)
             vConnection.Open()
             vConnection.Close()
         Catch ex As Exception
@@ -153,19 +152,18 @@ Public Class FrmConfigSqlServer
         Try
             Dim vConnString As String = ""
 
-            vConnString = vConnString + "Provider=sqloledb;"
             vConnString = vConnString + "Data Source=" & server & ";"
             vConnString = vConnString + "Initial catalog=;"
             vConnString = vConnString + "User Id=" & username & ";"
             vConnString = vConnString + "Password=" & password & ";"
 
-            Dim vConnection As New System.Data.OleDb.OleDbConnection(vConnString)
+            Dim vConnection As New SqlConnection(vConnString)
 
             vConnection.Open()
             Dim vCmdStr As String = "sp_Databases"
-            Dim vCmd As New System.Data.OleDb.OleDbCommand(vCmdStr, vConnection)
+            Dim vCmd As New SqlCommand(vCmdStr, vConnection)
             vCmd.CommandType = CommandType.StoredProcedure
-            Dim vDataReader As System.Data.OleDb.OleDbDataReader = vCmd.ExecuteReader()
+            Dim vDataReader As SqlDataReader = vCmd.ExecuteReader()
 
             While (vDataReader.Read() = True)
                 ret.Add(CType(vDataReader("Database_Name"), String))
