@@ -42,6 +42,31 @@ Public Module TestSupport
         Return seen
     End Function
 
+    ''' <summary>
+    ''' Runs action; when it opens a modal window of type T, handler acts on that window.
+    ''' </summary>
+    Public Sub WithDialog(Of T As Form)(ByVal handler As Action(Of T), ByVal action As Action)
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.Modal)
+                                If d Is Nothing Then Return
+                                tm.Stop()
+                                handler(d)
+                            End Sub
+        tm.Start()
+        action()
+        tm.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' A user's click on a grid cell.
+    ''' </summary>
+    Public Sub ClickCell(ByVal dgv As DataGridView, ByVal row As Integer, ByVal col As Integer)
+        dgv.CurrentCell = dgv.Rows(row).Cells(col)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, {New DataGridViewCellEventArgs(col, row)})
+        Pump()
+    End Sub
+
     Public Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
@@ -57,10 +82,14 @@ Public Module TestSupport
         End Get
     End Property
 
-    Public Function Scalar(ByVal sql As String) As Object
+    Public Function Scalar(ByVal sql As String, ParamArray values As Object()) As Object
         Using cn As New SqlClient.SqlConnection(ConnectionString)
             cn.Open()
-            Return New SqlClient.SqlCommand(sql, cn).ExecuteScalar()
+            Dim cmd As New SqlClient.SqlCommand(sql, cn)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Return cmd.ExecuteScalar()
         End Using
     End Function
 

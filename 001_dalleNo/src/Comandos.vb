@@ -42,6 +42,12 @@ Public Class Comandos
         mList.Add(Utilset0)
         mList.Add(Utilset1)
 
+        Dim Pesqtup = New Comando("4", "Pesquisa", "Pesquisa", "", "Pesquisa de Documentos", BarItemViews.Default)
+        Dim Conset5 = New Comando("992", "Pesquisa", "Pesquisa", "6", "Configuração da Pesquisa de Documentos", BarItemViews.LargeText)
+
+        mList.Add(Pesqtup)
+        mList.Add(Conset5)
+
     End Sub
 
     Public ReadOnly Property ListaComandos As List(Of Comando)
@@ -51,7 +57,7 @@ Public Class Comandos
             Dim rList = New List(Of Comando)
 
             For Each tmp In mList
-                ' Entries with an empty ParentId are the roots (5, 6 and 7 here), kept in
+                ' Entries with an empty ParentId are the roots (5, 6, 7 and 4 here), kept in
                 ' insertion order.
                 If tmp.ParentId.Length = 0 Then
                     rList.Add(tmp)

@@ -63,8 +63,11 @@ Public Class Form1
             Case "3"
             Case "4"
 
-                ' This search form is created once with Form1 and shown as its own window, so
-                ' repeated use reuses the same instance rather than embedding it.
+                ' This search form is created with Form1 and shown as its own window, so
+                ' repeated use reuses the same instance until that window is closed.
+                If frmPesqDocumentos.IsDisposed Then frmPesqDocumentos = New FrmPesqDocumentos
+                frmPesqDocumentos.mConnectionString = HelpDb.DbSysBuildConnectionString
+                frmPesqDocumentos.mUser = mCurrentUserId
                 frmPesqDocumentos.Visible = True
 
             Case "5.1"
@@ -135,6 +138,7 @@ Public Class Form1
 
             Case "992"
 
+                If frmPesqDoc100c.IsDisposed Then frmPesqDoc100c = New FrmPesqDoc100c
                 frmPesqDoc100c.Visible = True
 
             Case "7.1"

@@ -6,8 +6,8 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' Lists the searchable tables and columns, turns a column definition table into a SELECT over
-''' DOCGCCAB, and stores each user's searches as XML in isi_SysQuestoes, linked through
-''' isi_SysQuestoesUser.
+''' DOCGCCAB, and stores each user's searches as XML in velvovo_SysQuestoes, linked through
+''' velvovo_SysQuestoesUser.
 ''' </summary>
 Public Class DocSearch
 
@@ -21,7 +21,7 @@ Public Class DocSearch
     Public mExtensaoDocComComprasLin As String = String.Empty
 
     ''' <summary>
-    ''' The integer values are stored in isi_SysQuestoes.Tipo and used to filter saved searches.
+    ''' The integer values are stored in velvovo_SysQuestoes.Tipo and used to filter saved searches.
     ''' Renumbering detaches the existing ones.
     ''' </summary>
     Public Enum QuerysDefenition As Integer
@@ -758,10 +758,10 @@ Public Class DocSearch
             Dim mCommand As String = String.Empty
 
             mCommand += "SELECT       QT.Id, QT.Nome,QU.[Default] " + vbNewLine
-            mCommand += "FROM         [isi_SysUser] AS US " + vbNewLine
-            mCommand += "                 LEFT OUTER JOIN [isi_SysQuestoesUser] AS QU  " + vbNewLine
+            mCommand += "FROM         [velvovo_SysUser] AS US " + vbNewLine
+            mCommand += "                 LEFT OUTER JOIN [velvovo_SysQuestoesUser] AS QU  " + vbNewLine
             mCommand += "                     ON QU.USERID = US.[ID]  " + vbNewLine
-            mCommand += "                 LEFT OUTER JOIN [isi_SysQuestoes] AS QT " + vbNewLine
+            mCommand += "                 LEFT OUTER JOIN [velvovo_SysQuestoes] AS QT " + vbNewLine
             mCommand += "                     ON QT.ID = QU.QUESTAOID " + vbNewLine
             ' The TIPO test in WHERE drops rows where the outer joins found nothing, so a user
             ' with no saved searches of this type gets an empty table. The type is inlined as its
@@ -799,10 +799,10 @@ Public Class DocSearch
             Dim mCommand As String = String.Empty
 
             mCommand += "SELECT       QT.Id " + vbNewLine
-            mCommand += "FROM         [isi_SysUser] AS US " + vbNewLine
-            mCommand += "                 LEFT OUTER JOIN [isi_SysQuestoesUser] AS QU  " + vbNewLine
+            mCommand += "FROM         [velvovo_SysUser] AS US " + vbNewLine
+            mCommand += "                 LEFT OUTER JOIN [velvovo_SysQuestoesUser] AS QU  " + vbNewLine
             mCommand += "                     ON QU.USERID = US.[ID]  " + vbNewLine
-            mCommand += "                 LEFT OUTER JOIN [isi_SysQuestoes] AS QT " + vbNewLine
+            mCommand += "                 LEFT OUTER JOIN [velvovo_SysQuestoes] AS QT " + vbNewLine
             mCommand += "                     ON QT.ID = QU.QUESTAOID " + vbNewLine
             ' Same join as QuerysUtilizador plus an exact name match. Any returned row means the
             ' name is taken.
@@ -845,7 +845,7 @@ Public Class DocSearch
             Dim mCommand As String = String.Empty
 
             mCommand += "SELECT       * " + vbNewLine
-            mCommand += "FROM         isi_SysQuestoes AS QT  " + vbNewLine
+            mCommand += "FROM         velvovo_SysQuestoes AS QT  " + vbNewLine
             mCommand += "WHERE" + vbTab + vbTab + "QT.ID =@Id " + vbNewLine
 
             Using cnn As New SqlConnection(mConnectionString)
@@ -902,7 +902,7 @@ Public Class DocSearch
                 cmd.CommandType = CommandType.Text
                 ' SCOPE_IDENTITY returns the new Id from this INSERT's scope, which links the
                 ' search to the user below.
-                cmd.CommandText = "INSERT INTO [isi_SysQuestoes] ([Tipo],[Nome],[Comando]) VALUES (@Tipo, @Nome, @Comando); SELECT SCOPE_IDENTITY()"
+                cmd.CommandText = "INSERT INTO [velvovo_SysQuestoes] ([Tipo],[Nome],[Comando]) VALUES (@Tipo, @Nome, @Comando); SELECT SCOPE_IDENTITY()"
                 cmd.Connection = cnn
                 cmd.Parameters.AddWithValue("@Tipo", tipo)
                 cmd.Parameters.AddWithValue("@Nome", Nome)
@@ -916,7 +916,7 @@ Public Class DocSearch
             Using cnn As New SqlConnection(mConnectionString)
                 Dim cmd As New SqlCommand
                 cmd.CommandType = CommandType.Text
-                cmd.CommandText = "INSERT INTO [isi_SysQuestoesUser] ([UserId],[QuestaoId],[Default]) VALUES (@UserId, @QuestaoId, @Default)"
+                cmd.CommandText = "INSERT INTO [velvovo_SysQuestoesUser] ([UserId],[QuestaoId],[Default]) VALUES (@UserId, @QuestaoId, @Default)"
                 cmd.Connection = cnn
                 cmd.Parameters.AddWithValue("@UserId", UserId)
                 cmd.Parameters.AddWithValue("@QuestaoId", QueryId)
@@ -947,7 +947,7 @@ Public Class DocSearch
             ' Only the XML command changes. The name, type and user link stay as they were.
             xmlqry = QueryUtilizadorToXmlString(dtqry)
 
-            mCommand = "UPDATE [isi_SysQuestoes] SET [Comando] = @Comando WHERE [Id]=@Id "
+            mCommand = "UPDATE [velvovo_SysQuestoes] SET [Comando] = @Comando WHERE [Id]=@Id "
 
 
             Using cnn As New SqlConnection(mConnectionString)
@@ -988,7 +988,7 @@ Public Class DocSearch
             ' Deletes the search, then the user link, on separate connections without a
             ' transaction. If the second step fails, the first stays done and the error is
             ' swallowed.
-            mCommand = "DELETE FROM [isi_SysQuestoes]  WHERE Id=@Id "
+            mCommand = "DELETE FROM [velvovo_SysQuestoes]  WHERE Id=@Id "
 
             Using cnn As New SqlConnection(mConnectionString)
                 Using cmd As New SqlCommand(mCommand)
@@ -1001,7 +1001,7 @@ Public Class DocSearch
             End Using
 
 
-            mCommand = "DELETE FROM [isi_SysQuestoesUser] WHERE [UserId]=@UserId AND [QuestaoId]=@QuestaoId "
+            mCommand = "DELETE FROM [velvovo_SysQuestoesUser] WHERE [UserId]=@UserId AND [QuestaoId]=@QuestaoId "
 
             Using cnn As New SqlConnection(mConnectionString)
                 Using cmd As New SqlCommand(mCommand)
@@ -1066,7 +1066,7 @@ Public Class DocSearch
 
         Try
 
-            mCommand += "SELECT [Id] FROM [isi_SysUser] WHERE [User]=@User " + vbNewLine
+            mCommand += "SELECT [Id] FROM [velvovo_SysUser] WHERE [User]=@User " + vbNewLine
 
             Using cnn As New SqlConnection(mConnectionString)
                 cnn.Open()

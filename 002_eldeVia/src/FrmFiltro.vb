@@ -152,9 +152,9 @@ Public Class FrmFiltro
                     ' If SetValuesFromString was never called, mFiltro is Nothing and the
                     ' exception ends in the empty Catch, leaving the list cleared.
                     If mFiltro.Length > 0 Then
-                        ' The separator string is handed to Split as characters, so the text is
-                        ' not cut at the whole " , ". The check below drops the lone "," pieces.
-                        Dim arrIndices() As String = mFiltro.Split(cDelimiterPertence)
+                        ' The text is cut at the whole " , ", so values may hold spaces. The check
+                        ' below drops lone "," pieces.
+                        Dim arrIndices() As String = mFiltro.Split(New String() {cDelimiterPertence}, StringSplitOptions.None)
                         For ndx As Integer = 0 To arrIndices.Length - 1
                             If (arrIndices(ndx) <> cDelimiterPertence.Trim) Then
                                 EditableList1.ListBox.Items.Add(arrIndices(ndx))
@@ -181,13 +181,11 @@ Public Class FrmFiltro
                     Me.Width = 225
                     Me.Height = 210
                     If mFiltro.Length > 0 Then
-                        ' The split is by characters here too. A missing piece throws into the
-                        ' empty Catch after the lower limit is already filled in.
-                        Dim arrIndices() As String = mFiltro.Split(cDelimiterEntre)
+                        ' The text is cut at the whole " e ", as in "10 e 20" giving "10", "20". A
+                        ' missing piece throws into the empty Catch after the lower limit is filled in.
+                        Dim arrIndices() As String = mFiltro.Split(New String() {cDelimiterEntre}, StringSplitOptions.None)
                         TxtInicio.Text = arrIndices(0)
-                        ' Index 2, not 1: the middle piece is the "e", as in "10 e 20" giving
-                        ' "10", "e", "20".
-                        TxtFim.Text = arrIndices(2)
+                        TxtFim.Text = arrIndices(1)
                     Else
                         ' Default
                     End If

@@ -41,12 +41,12 @@ Public Class FrmSaveAs
 
     Private Sub BtGravar_Click(sender As Object, e As EventArgs) Handles BtGravar.Click
         Cancelou = False
-        MyBase.Hide()
+        MyBase.Close()
     End Sub
 
     Private Sub BtCancel_Click(sender As Object, e As EventArgs) Handles BtCancel.Click
         Cancelou = True
-        MyBase.Hide()
+        MyBase.Close()
     End Sub
 
     Private Sub FrmSaveAs_Load(sender As Object, e As EventArgs) Handles MyBase.Load

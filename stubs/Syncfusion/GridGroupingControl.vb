@@ -273,7 +273,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             View.AllowUserToAddRows = False
             View.AllowUserToDeleteRows = False
             View.RowHeadersWidth = 20
-            View.EditMode = DataGridViewEditMode.EditOnEnter
+            View.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
             Controls.Add(View)
         End Sub
 
@@ -382,9 +382,6 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
                     st.CopyFrom(col.Appearance.AnyRecordFieldCell)
                     If col.DataType Is GetType(Boolean) AndAlso st.CellType = GridCellTypeName.TextBox Then st.CellType = GridCellTypeName.CheckBox
                     st.CellValue = CType(el, Record).GetValue(col.Name)
-                    Dim rec As Record = CType(el, Record)
-                    Dim name As String = col.Name
-                    st.TextSetter = Sub(t) rec.SetValue(name, t)
                 End If
             ElseIf TypeOf el Is CaptionRow Then
                 id.TableCellType = GridTableCellType.CaptionCell
@@ -394,7 +391,8 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
                 If col IsNot Nothing Then st.CellValue = col.HeaderText
             End If
             RaiseEvent QueryCellStyleInfo(Me, New GridTableCellStyleInfoEventArgs(st))
-            st.TextSetter = Nothing
+            ' Text set while the style is queried only changes what the cell shows; from here on
+            ' it writes to the record, as GridModel(row, col).Text does.
             If TypeOf el Is Record AndAlso col IsNot Nothing Then
                 Dim rec As Record = CType(el, Record)
                 Dim name As String = col.Name
@@ -427,6 +425,7 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
                 Dim firstRow As Integer = View.FirstDisplayedScrollingRowIndex
                 Dim dt As DataTable = TryCast(mDataSource, DataTable)
                 Table.Load(dt, If(TableDescriptor.GroupedColumns.Count > 0, TableDescriptor.GroupedColumns(0), Nothing))
+                View.CurrentCell = Nothing
                 View.Rows.Clear()
                 View.Columns.Clear()
                 View.ReadOnly = BrowseOnly OrElse TableModel.ReadOnly
