@@ -39,6 +39,24 @@ Public Class PrintExportTests
     End Sub
 
     <Fact>
+    Public Sub PrintingWithoutPreviewSendsThePagesToThePrinter()
+        Dim f As dalleNo.Form1 = StartMainForm()
+        Dim folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+        Dim before As Integer = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.pdf").Length, 0)
+        Try
+            Dim grid As GridGroupingControl = OperacoesGrid(f)
+            Answering("OK", Sub() Call New eldeVia.SyncfusionHelper().GGC_Print(False, "Operações", "Copyright", grid))
+            Dim deadline As Date = Now.AddSeconds(20)
+            While Now < deadline AndAlso Not (IO.Directory.Exists(folder) AndAlso IO.Directory.GetFiles(folder, "*.pdf").Length > before)
+                Threading.Thread.Sleep(200)
+            End While
+            Assert.True(IO.Directory.GetFiles(folder, "*.pdf").Length > before)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ExportWritesTheShownColumnsAndLabelsToXls()
         Dim f As dalleNo.Form1 = StartMainForm()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".XLS")

@@ -60,6 +60,12 @@ Namespace Syncfusion.GridHelperClasses
             Dim b As Rectangle = e.MarginBounds
             mPage += 1
             Dim g As Graphics = e.Graphics
+            If Not PrintController.IsPreview Then
+                ' Mono's printer graphics place text in points and lines in hundredths of an
+                ' inch; in points scaled to hundredths, both land where they are drawn.
+                g.PageUnit = GraphicsUnit.Point
+                g.ScaleTransform(0.72F, 0.72F)
+            End If
             If HeaderHeight > 0 Then RaiseEvent DrawGridPrintHeader(Me, New GridPrintHeaderFooterTemplateArgs(g, New Rectangle(b.Left, b.Top, b.Width, HeaderHeight), mPage, mPageCount))
 
             Dim widths As New List(Of Single)
@@ -72,29 +78,32 @@ Namespace Syncfusion.GridHelperClasses
                     widths(i) = widths(i) * b.Width / total
                 Next
             End If
-            Dim fmt As New StringFormat With {.Trimming = StringTrimming.EllipsisCharacter, .FormatFlags = StringFormatFlags.NoWrap, .LineAlignment = StringAlignment.Center}
             Dim y As Single = b.Top + HeaderHeight
             Using bold As New Font(mFont, FontStyle.Bold)
-                DrawRow(g, mColumns.Select(Function(c) c.HeaderText).ToArray(), widths, b.Left, y, bold, fmt, Brushes.Gainsboro)
+                DrawRow(g, mColumns.Select(Function(c) c.HeaderText).ToArray(), widths, b.Left, y, bold, Brushes.Gainsboro)
             End Using
             y += RowHeight
             Dim perPage As Integer = RowsPerPage(b)
             Dim first As Integer = (mPage - 1) * perPage
             For r As Integer = first To Math.Min(first + perPage, mRows.Count) - 1
-                DrawRow(g, mRows(r), widths, b.Left, y, mFont, fmt, Nothing)
+                DrawRow(g, mRows(r), widths, b.Left, y, mFont, Nothing)
                 y += RowHeight
             Next
             If FooterHeight > 0 Then RaiseEvent DrawGridPrintFooter(Me, New GridPrintHeaderFooterTemplateArgs(g, New Rectangle(b.Left, b.Bottom - FooterHeight, b.Width, FooterHeight), mPage, mPageCount))
-            fmt.Dispose()
             e.HasMorePages = mPage < mPageCount
         End Sub
 
-        Private Sub DrawRow(ByVal g As Graphics, ByVal texts As String(), ByVal widths As List(Of Single), ByVal x As Single, ByVal y As Single, ByVal font As Font, ByVal fmt As StringFormat, ByVal back As Brush)
+        Private Sub DrawRow(ByVal g As Graphics, ByVal texts As String(), ByVal widths As List(Of Single), ByVal x As Single, ByVal y As Single, ByVal font As Font, ByVal back As Brush)
             For i As Integer = 0 To texts.Length - 1
                 Dim cell As New RectangleF(x, y, widths(i), RowHeight)
                 If back IsNot Nothing Then g.FillRectangle(back, cell)
                 g.DrawRectangle(Pens.Silver, cell.X, cell.Y, cell.Width, cell.Height)
-                g.DrawString(texts(i), font, Brushes.Black, RectangleF.Inflate(cell, -2, 0), fmt)
+                ' Drawn at a point and cut to the cell's width.
+                Dim t As String = texts(i)
+                While t.Length > 0 AndAlso g.MeasureString(t, font).Width > widths(i) - 4
+                    t = t.Substring(0, t.Length - 1)
+                End While
+                g.DrawString(t, font, Brushes.Black, x + 2, y + 3)
                 x += widths(i)
             Next
         End Sub
