@@ -137,7 +137,7 @@ Public Class Engine
             st = OutsideLiterals(st, Function(s)
                                          s = Regex.Replace(s, "--[^\n]*", "")
                                          s = Regex.Replace(s, "\bN$", "")
-                                         s = Regex.Replace(s, "\[([^\]]*)\]", """$1""")
+                                         s = Regex.Replace(s, "\[((?:[^\]]|\]\])*)\]", Function(q) """" & q.Groups(1).Value.Replace("]]", "]").Replace("""", """""") & """")
                                          s = Regex.Replace(s, "(""dbo""|\bdbo)\s*\.\s*", "", RegexOptions.IgnoreCase)
                                          s = Regex.Replace(s, "\bsys\s*\.\s*""?sysdatabases""?", "(" & dbs & ")", RegexOptions.IgnoreCase)
                                          s = Regex.Replace(s, """?INFORMATION_SCHEMA""?\s*\.\s*""?TABLES""?", "(SELECT '" & Database.Replace("'", "''") & "' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name COLLATE SQLSERVER AS TABLE_NAME, 'BASE TABLE' AS TABLE_TYPE FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite_%')", RegexOptions.IgnoreCase)

@@ -5,7 +5,7 @@
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
 data=$1 port=$2
-dotnet build "$here/SqlServer.vbproj" -v q -nologo -o "$here/bin/out" >/dev/null
+dotnet build "$here/SqlServer.vbproj" -v q -nologo -o "$here/bin/out" >&2
 srv=(dotnet "$here/bin/out/SqlServer.dll" --folder "$data" --user sa --password dalleNo2020)
 [ -f "$data/dalleNo.db" ] || "${srv[@]}" --database dalleNo --script "$here/demo.sql"
 "${srv[@]}" --port "$port" > "$data/server.log" 2>&1 &
