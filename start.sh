@@ -7,7 +7,7 @@ cd "$(dirname "$0")"
 mkdir -p data
 bash stubs/cups-pdf.sh || echo "No printer queue: printing is unavailable."
 pid=$(bash stubs/SqlServer/run.sh "$PWD/data" 14330)
-trap 'kill $pid 2>/dev/null' EXIT
+trap 'kill $pid 2>/dev/null' EXIT INT TERM
 dotnet build dalleNo.slnx -v q -nologo
 user=$(id -un)
 printf "INSERT INTO [velvovo_SysUser] ([User]) SELECT '%s' WHERE NOT EXISTS (SELECT 1 FROM [velvovo_SysUser] WHERE [User] = '%s')\n" "${user//\'/\'\'}" "${user//\'/\'\'}" > data/adduser.sql

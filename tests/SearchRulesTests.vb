@@ -59,6 +59,7 @@ Public Class SearchRulesTests
 
     <Fact>
     Public Sub ASavedQueryKeepsItsFiltersButNotColumnsThatAreOnlyShown()
+        Connector().SysCreateTables()
         Dim user As String = "teste" & Guid.NewGuid().ToString("N")
         Scalar("INSERT INTO [velvovo_SysUser] ([User]) VALUES (@p0)", user)
         Dim dt As DataTable = Definitions()

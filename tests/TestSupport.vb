@@ -75,10 +75,17 @@ Public Module TestSupport
         Return AllControls(parent).OfType(Of T)().First(Function(x) x.Name = name)
     End Function
 
+    ''' <summary>
+    ''' The program's connector on the database its INI names.
+    ''' </summary>
+    Public Function Connector() As dalleNo.DbXRTLConnector
+        Dim ini As New isiKernel2020.IniFile(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dalleNo.INI"))
+        Return New dalleNo.DbXRTLConnector(ini.Read("Servidor", "Ligação"), ini.Read("Basedados", "Ligação"), ini.Read("Utilizador", "Ligação"), ini.Read("PassWord", "Ligação"))
+    End Function
+
     Public ReadOnly Property ConnectionString As String
         Get
-            Dim ini As New isiKernel2020.IniFile(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dalleNo.INI"))
-            Return String.Format("data source={0};initial catalog={1};user id={2};password={3};", ini.Read("Servidor", "Ligação"), ini.Read("Basedados", "Ligação"), ini.Read("Utilizador", "Ligação"), ini.Read("PassWord", "Ligação"))
+            Return Connector().DbSysBuildConnectionString()
         End Get
     End Property
 

@@ -208,10 +208,10 @@ Public Class Form1
         StatusBarAdvPanel1.Text = mCopyright
     End Sub
     Private Sub StatusBarAdvPanel1_MouseClick(sender As Object, e As MouseEventArgs) Handles StatusBarAdvPanel1.MouseClick
-        Process.Start(mWebsite)
+        Desktop.Abrir(mWebsite)
     End Sub
     Private Sub StatusBarAdvPanel2_MouseClick(sender As Object, e As MouseEventArgs) Handles StatusBarAdvPanel2.MouseClick
-        Process.Start(mWebsite)
+        Desktop.Abrir(mWebsite)
     End Sub
     Private Sub ComandosBuild()
         Dim comandos As New Comandos
@@ -391,9 +391,7 @@ Public Class Form1
 
                     'open xls question
                     If MessageBox.Show("Pretende consultar o ficheiro xls?", "Exportação para Excel", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.Yes Then
-                        Dim p As New Process()
-                        p.StartInfo.FileName = SaveFileDialog1.FileName
-                        p.Start()
+                        Desktop.Abrir(SaveFileDialog1.FileName)
                     End If
                 End With
 

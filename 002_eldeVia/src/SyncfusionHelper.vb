@@ -29,11 +29,9 @@ Public Class SyncfusionHelper
             If askpreview Then
                 Dim cr As MsgBoxResult = MsgBox("Pretende consultar o ficheiro Excel?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Exportação para Excel")
                 If cr = MsgBoxResult.Yes Then
-                    ' With only FileName set, the file opens in whatever program Windows
-                    ' associates with its extension.
-                    Dim proc As New Process()
-                    proc.StartInfo.FileName = sFileName
-                    proc.Start()
+                    ' The file opens in whatever program the desktop associates with its
+                    ' extension.
+                    isiKernel2020.Desktop.Abrir(sFileName)
                 End If
             End If
 

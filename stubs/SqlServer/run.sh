@@ -7,6 +7,7 @@ here=$(cd "$(dirname "$0")" && pwd)
 data=$1 port=$2
 dotnet build "$here/SqlServer.vbproj" -v q -nologo -o "$here/bin/out" >&2
 srv=(dotnet "$here/bin/out/SqlServer.dll" --folder "$data" --user sa --password dalleNo2020)
+if (exec 3<>/dev/tcp/127.0.0.1/"$port") 2>/dev/null; then echo "Port $port is in use." >&2; exit 1; fi
 [ -f "$data/dalleNo.db" ] || "${srv[@]}" --database dalleNo --script "$here/demo.sql"
 "${srv[@]}" --port "$port" > "$data/server.log" 2>&1 &
 echo $!
