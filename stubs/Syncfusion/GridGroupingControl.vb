@@ -568,6 +568,16 @@ Namespace Syncfusion.Windows.Forms.Grid.Grouping
             End If
         End Sub
 
+        ''' <summary>
+        ''' A caption row shows only its expander and caption; its check box and combo cells stay blank.
+        ''' </summary>
+        Private Sub View_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles View.CellPainting
+            If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso TypeOf View.Rows(e.RowIndex).Tag Is CaptionRow AndAlso Not TypeOf View.Rows(e.RowIndex).Cells(e.ColumnIndex) Is DataGridViewTextBoxCell Then
+                e.PaintBackground(e.CellBounds, False)
+                e.Handled = True
+            End If
+        End Sub
+
         Private Sub View_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles View.DataError
             e.ThrowException = False
         End Sub
