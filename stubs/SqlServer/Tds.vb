@@ -103,7 +103,7 @@ Public Class TdsReader
     Public Function ParamValue() As Object
         Dim t As Byte = U8()
         Select Case t
-            Case &H26, &H68, &H6D, &H6F, &H24 ' INTN, BITN, FLTN, DATETIMN, GUID
+            Case &H26, &H68, &H6D, &H6F ' INTN, BITN, FLTN, DATETIMN
                 U8()
                 Dim n As Integer = U8()
                 If n = 0 Then Return DBNull.Value
@@ -114,18 +114,12 @@ Public Class TdsReader
                     Case &H6F
                         If n = 4 Then Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToUInt16(b, 0)).AddMinutes(BitConverter.ToUInt16(b, 2))
                         Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(b, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(b, 4) * 10 / 3.0))
-                    Case &H24 : Return New Guid(b).ToString()
                     Case Else
                         If n = 1 Then Return CLng(b(0))
                         If n = 2 Then Return CLng(BitConverter.ToInt16(b, 0))
                         If n = 4 Then Return CLng(BitConverter.ToInt32(b, 0))
                         Return BitConverter.ToInt64(b, 0)
                 End Select
-            Case &H30, &H32 : Return CLng(U8()) ' INT1, BIT
-            Case &H34 : Return CLng(BitConverter.ToInt16(Bytes(2), 0))
-            Case &H38 : Return CLng(I32())
-            Case &H7F : Return BitConverter.ToInt64(Bytes(8), 0)
-            Case &H3E : Return BitConverter.ToDouble(Bytes(8), 0)
             Case &H6A, &H6C ' DECIMALN, NUMERICN
                 U8()
                 U8()
@@ -136,9 +130,9 @@ Public Class TdsReader
                 Dim m As New Numerics.BigInteger(Bytes(n - 1).Concat({CByte(0)}).ToArray())
                 Dim v As Double = CDbl(m) / Math.Pow(10, scale)
                 Return If(sign = 0, -v, v)
-            Case &HE7, &HEF, &HA7, &HAF, &HA5, &HAD ' NVARCHAR, NCHAR, VARCHAR, CHAR, VARBINARY, BINARY
+            Case &HE7, &HA7 ' NVARCHAR, VARCHAR
                 Dim max As Integer = U16()
-                If t <> &HA5 AndAlso t <> &HAD Then Bytes(5)
+                Bytes(5)
                 Dim raw As Byte()
                 If max = &HFFFF Then
                     Dim total As Long = BitConverter.ToInt64(Bytes(8), 0)
@@ -155,22 +149,7 @@ Public Class TdsReader
                     If n = &HFFFF Then Return DBNull.Value
                     raw = Bytes(n)
                 End If
-                If t = &HA5 OrElse t = &HAD Then Return raw
-                Return If(t = &HE7 OrElse t = &HEF, Encoding.Unicode.GetString(raw), Encoding.Latin1.GetString(raw))
-            Case &H28 ' DATEN
-                Dim n As Integer = U8()
-                If n = 0 Then Return DBNull.Value
-                Dim b As Byte() = Bytes(3)
-                Return New DateTime(1, 1, 1).AddDays(b(0) + b(1) * 256 + b(2) * 65536)
-            Case &H2A ' DATETIME2N
-                Dim scale As Integer = U8()
-                Dim n As Integer = U8()
-                If n = 0 Then Return DBNull.Value
-                Dim b As Byte() = Bytes(n)
-                Dim tb(7) As Byte
-                Array.Copy(b, 0, tb, 0, n - 3)
-                Dim ticks As Long = BitConverter.ToInt64(tb, 0) * CLng(Math.Pow(10, 7 - scale))
-                Return New DateTime(1, 1, 1).AddDays(b(n - 3) + b(n - 2) * 256 + b(n - 1) * 65536).AddTicks(ticks)
+                Return If(t = &HE7, Encoding.Unicode.GetString(raw), Encoding.Latin1.GetString(raw))
         End Select
         Throw New NotSupportedException("Tipo de parâmetro TDS " & t.ToString("X2") & " não suportado.")
     End Function

@@ -33,7 +33,6 @@ Namespace Syncfusion.Windows.Forms.Grid
         Public Const TextBox As String = "TextBox"
         Public Const ComboBox As String = "ComboBox"
         Public Const CheckBox As String = "CheckBox"
-        Public Const [Static] As String = "Static"
     End Class
 
     Public NotInheritable Class GridUtil
