@@ -2,8 +2,7 @@ Public Class ConfigTests
     Private ReadOnly mIni As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "dalleNo.INI")
 
     Private Function OpenScreen(ByVal f As dalleNo.Form1, ByVal name As String) As Form
-        Click(Find(Of Panel)(f, "pnlCommands"), "Configuração")
-        Click(Find(Of Panel)(f, "pnlSubCommands"), name)
+        Command(f, "Configuração", name)
         Return CType(Find(Of Panel)(f, "pnlBody").Controls(0), Form)
     End Function
 

@@ -1,13 +1,4 @@
-Imports Syncfusion.Windows.Forms.Grid.Grouping
-
 Public Class DiagnosticsTests
-    Private Function OpenScreen(ByVal f As dalleNo.Form1, ByVal name As String) As DataGridView
-        Click(Find(Of Panel)(f, "pnlCommands"), "Diagnósticos")
-        Click(Find(Of Panel)(f, "pnlSubCommands"), name)
-        Pump(20)
-        Return Find(Of GridGroupingControl)(f, "gridGroupingControl1").Controls.OfType(Of DataGridView)().First()
-    End Function
-
     Private Function Column(ByVal dgv As DataGridView, ByVal header As String) As String()
         Dim c As DataGridViewColumn = dgv.Columns.Cast(Of DataGridViewColumn)().First(Function(x) x.HeaderText = header)
         Return dgv.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(c.Index).Value)).ToArray()
@@ -17,7 +8,8 @@ Public Class DiagnosticsTests
     Public Sub OperacoesListsSinceTwoMonthsWithLabelsAndRemovesTheSelectedRow()
         Dim f As dalleNo.Form1 = StartMainForm()
         Try
-            Dim dgv As DataGridView = OpenScreen(f, "Operações")
+            Command(f, "Diagnósticos", "Operações")
+            Dim dgv As DataGridView = View(f, "gridGroupingControl1")
             Dim headers As String() = dgv.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText).ToArray()
             Assert.Equal({"Nº", "Data Criação", "Comando", "Estado", "Resposta", "Data Operação", "Questão"}, headers)
             Dim before As Integer = CInt(Scalar("SELECT COUNT(*) FROM UX_velvovoRTLOperations WHERE DataCriacao >= DATEADD(month, -2, GETDATE())"))
@@ -33,7 +25,7 @@ Public Class DiagnosticsTests
             dgv.Rows(0).Selected = True
             Answering("Yes", Sub() Click(f, "Remover"))
             Pump(20)
-            dgv = Find(Of GridGroupingControl)(f, "gridGroupingControl1").Controls.OfType(Of DataGridView)().First()
+            dgv = View(f, "gridGroupingControl1")
             Assert.Equal(before - 1, dgv.Rows.Count)
             Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM UX_velvovoRTLOperations WHERE Id = " & id)))
         Finally
@@ -45,7 +37,8 @@ Public Class DiagnosticsTests
     Public Sub LeiturasShowsCodeLabelsIncludingLetterCodes()
         Dim f As dalleNo.Form1 = StartMainForm()
         Try
-            Dim dgv As DataGridView = OpenScreen(f, "Leituras")
+            Command(f, "Diagnósticos", "Leituras")
+            Dim dgv As DataGridView = View(f, "gridGroupingControl1")
             Assert.Equal(CInt(Scalar("SELECT COUNT(*) FROM Pick5DocCab WHERE DataHora >= DATEADD(month, -2, GETDATE())")), dgv.Rows.Count)
             Assert.Contains("1-Fornecedor", Column(dgv, "Tipo Terceiro"))
             Assert.Contains("1000-Em Integração", Column(dgv, "Estado"))

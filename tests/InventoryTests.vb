@@ -1,11 +1,7 @@
-Imports Syncfusion.Windows.Forms.Grid.Grouping
-
 Public Class InventoryTests
     Private Function Open(ByVal f As dalleNo.Form1, ByVal root As String, ByVal name As String) As DataGridView
-        Click(Find(Of Panel)(f, "pnlCommands"), root)
-        Click(Find(Of Panel)(f, "pnlSubCommands"), name)
-        Pump(20)
-        Return Find(Of GridGroupingControl)(f, "gridGroupingControl1").Controls.OfType(Of DataGridView)().First()
+        Command(f, root, name)
+        Return View(f, "gridGroupingControl1")
     End Function
 
     ''' <summary>

@@ -5,9 +5,7 @@ Imports Syncfusion.GridHelperClasses
 
 Public Class PrintExportTests
     Private Function OperacoesGrid(ByVal f As dalleNo.Form1) As GridGroupingControl
-        Click(Find(Of Panel)(f, "pnlCommands"), "Diagnósticos")
-        Click(Find(Of Panel)(f, "pnlSubCommands"), "Operações")
-        Pump(20)
+        Command(f, "Diagnósticos", "Operações")
         Return Find(Of GridGroupingControl)(f, "gridGroupingControl1")
     End Function
 
@@ -68,7 +66,7 @@ Public Class PrintExportTests
                 Assert.Equal("Nº", sheet.GetRow(0).GetCell(0).StringCellValue)
                 Assert.Equal("Comando", sheet.GetRow(0).GetCell(2).StringCellValue)
                 Assert.Equal(grid.Table.Records.Count, sheet.LastRowNum)
-                Dim shown = grid.Controls.OfType(Of DataGridView)().First().Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(2).Value))
+                Dim shown = View(f, "gridGroupingControl1").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(2).Value))
                 Dim labels = Enumerable.Range(1, sheet.LastRowNum).Select(Function(r) sheet.GetRow(r).GetCell(2).StringCellValue)
                 Assert.Equal(shown, labels)
                 Assert.All(labels, Sub(l) Assert.Matches("^\d+-\w", l))

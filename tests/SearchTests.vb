@@ -6,7 +6,7 @@ Public Class SearchTests
 
     Private Function Grid(ByVal name As String) As DataGridView
         Pump(10)
-        Return Find(Of GridGroupingControl)(mForm, name).Controls.OfType(Of DataGridView)().First()
+        Return View(mForm, name)
     End Function
 
     Private Function RowOf(ByVal coluna As String) As Integer
@@ -39,7 +39,7 @@ Public Class SearchTests
         Dim f As dalleNo.Form1 = StartMainForm()
         Try
             Scalar("INSERT INTO [velvovo_SysUser] ([User]) SELECT @p0 WHERE NOT EXISTS (SELECT 1 FROM [velvovo_SysUser] WHERE [User] = @p0)", Environment.UserName)
-            Click(Find(Of Panel)(f, "pnlCommands"), "Pesquisa")
+            Command(f, "Pesquisa")
             mForm = Application.OpenForms.OfType(Of FrmPesqDocumentos)().Single()
             Dim combo As ComboBox = Find(Of ComboBox)(mForm, "ComboBoxAdvBound")
             Assert.Equal("<Nova Questão>", combo.Text)
@@ -69,7 +69,7 @@ Public Class SearchTests
                                      End Sub, Sub() Click(mForm, "Gravar"))
             Assert.Equal(-1, CInt(Scalar("SELECT QU.[Default] FROM [velvovo_SysQuestoes] AS QT JOIN [velvovo_SysQuestoesUser] AS QU ON QU.QuestaoId = QT.Id WHERE QT.Nome = @p0", "Lisboa A")))
             mForm.Hide()
-            Click(Find(Of Panel)(f, "pnlCommands"), "Pesquisa")
+            Command(f, "Pesquisa")
             Assert.True(f.Enabled)
             Assert.Equal("Lisboa A", combo.Text)
             Assert.Equal({"1"}, Results(False))
@@ -80,15 +80,14 @@ Public Class SearchTests
             Filtro("NNUMDOC", Sub(d) Find(Of TextBox)(d, "TxtFim").Text = "3")
             Click(mForm, "Gravar")
             mForm.Hide()
-            Click(Find(Of Panel)(f, "pnlCommands"), "Pesquisa")
+            Command(f, "Pesquisa")
             Assert.Equal({"1", "3"}, Results())
 
             Assert.Contains("Confirma a remoção da Questão <Lisboa A>?", Answering("Yes", Sub() Click(mForm, "Remover")))
             Assert.Equal({"<Nova Questão>"}, CType(combo.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("Nome"))).ToArray())
             mForm.Close()
 
-            Click(Find(Of Panel)(f, "pnlCommands"), "Configuração")
-            Click(Find(Of Panel)(f, "pnlSubCommands"), "Pesquisa")
+            Command(f, "Configuração", "Pesquisa")
             Assert.True(Application.OpenForms.OfType(Of dalleNo.FrmPesqDoc100c)().Single().Visible)
         Finally
             For Each w In Application.OpenForms.Cast(Of Form)().ToList()

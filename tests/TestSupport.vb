@@ -110,6 +110,22 @@ Public Module TestSupport
         Return f
     End Function
 
+    ''' <summary>
+    ''' A command as the user reaches it: its root button, then its sub-command when given.
+    ''' </summary>
+    Public Sub Command(ByVal f As dalleNo.Form1, ByVal root As String, Optional ByVal name As String = Nothing)
+        Click(Find(Of Panel)(f, "pnlCommands"), root)
+        If name IsNot Nothing Then Click(Find(Of Panel)(f, "pnlSubCommands"), name)
+        Pump(20)
+    End Sub
+
+    ''' <summary>
+    ''' The rows that a grid stand-in shows.
+    ''' </summary>
+    Public Function View(ByVal parent As Control, ByVal grid As String) As DataGridView
+        Return Find(Of Syncfusion.Windows.Forms.Grid.Grouping.GridGroupingControl)(parent, grid).Controls.OfType(Of DataGridView)().First()
+    End Function
+
     Public Sub Click(ByVal parent As Control, ByVal text As String)
         AllControls(parent).OfType(Of Button)().First(Function(b) b.Text = text AndAlso b.Visible).PerformClick()
         Pump()
