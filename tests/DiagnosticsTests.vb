@@ -43,6 +43,7 @@ Public Class DiagnosticsTests
             Assert.Contains("1-Fornecedor", Column(dgv, "Tipo Terceiro"))
             Assert.Contains("1000-Em Integração", Column(dgv, "Estado"))
             Assert.Contains("E-Entrada", Column(dgv, "T.Movimento"))
+            Assert.Contains(2.5D, Column(dgv, "Desconto").Select(Function(v) CDec(v)))
         Finally
             f.Close()
         End Try

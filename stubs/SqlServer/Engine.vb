@@ -214,13 +214,17 @@ Public Class Engine
     ''' <summary>
     ''' Column types from the declared types, or from the values where an expression has none.
     ''' </summary>
-    Private Shared Function Columns(ByVal r As SqliteDataReader, ByVal rows As List(Of Object())) As List(Of ResultColumn)
+    Private Function Columns(ByVal r As SqliteDataReader, ByVal rows As List(Of Object())) As List(Of ResultColumn)
         Dim cols As New List(Of ResultColumn)
+        Dim schema As Data.DataTable = r.GetSchemaTable()
         For i As Integer = 0 To r.FieldCount - 1
             Dim c As New ResultColumn With {.Name = r.GetName(i)}
             Dim decl As String = ""
             Try
                 decl = If(r.GetDataTypeName(i), "").ToLowerInvariant()
+                ' GetDataTypeName drops "(p,s)": a table's column gives its whole declared type.
+                Dim s As Data.DataRow = schema.Rows(i), t As String = Nothing, coll As String = Nothing, nn, pk, ai As Integer
+                If s("BaseTableName") IsNot DBNull.Value AndAlso SQLitePCL.raw.sqlite3_table_column_metadata(mConnection.Handle, Nothing, CStr(s("BaseTableName")), CStr(s("BaseColumnName")), t, coll, nn, pk, ai) = 0 AndAlso t IsNot Nothing Then decl = t.ToLowerInvariant()
             Catch
             End Try
             Dim k As Integer = i
