@@ -205,6 +205,16 @@ Namespace Syncfusion.Windows.Forms.Tools
             Controls.Add(Button)
             Controls.Add(TextBox)
             ListBox.Dock = DockStyle.Fill
+            AddHandler ListBox.DrawItem, AddressOf DrawListItem
+        End Sub
+        ''' <summary>
+        ''' An owner-drawn list is painted here, as the control does: each item's text, the selected one highlighted.
+        ''' </summary>
+        Private Sub DrawListItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
+            If e.Index < 0 Then Return
+            e.DrawBackground()
+            TextRenderer.DrawText(e.Graphics, ListBox.GetItemText(ListBox.Items(e.Index)), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.Left Or TextFormatFlags.VerticalCenter)
+            e.DrawFocusRectangle()
         End Sub
     End Class
 
