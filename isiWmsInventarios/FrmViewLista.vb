@@ -17,10 +17,6 @@ Public Class FrmViewLista
     Private mColunas As String()
     Private mCabecalhos As String()
 
-    Public Sub New()
-        InitializeComponent()
-    End Sub
-
     ''' <summary>
     ''' colunas e cabecalhos andam aos pares; colunaData vazia lista a tabela toda.
     ''' </summary>
@@ -100,23 +96,19 @@ End Class
 
 Public Class FrmInvContagens
     Inherits FrmViewLista
-    Private mConfigFile As String = String.Empty
     Public Sub New(ByVal ConnectionString As String, ByVal ConfigFile As String)
         MyBase.New(ConnectionString, "Controle de Contagens - Inventário", "InvContagens", "DataHora",
                    {"Id", "Inventario_Id", "Artigo", "Localizacao", "Quantidade", "DataHora", "CodUtil"},
                    {"Nº", "Inventário", "Artigo", "Localização", "Quantidade", "Data", "Utilizador"})
-        mConfigFile = ConfigFile
     End Sub
 End Class
 
 Public Class FrmViewPreparacoes
     Inherits FrmViewLista
-    Private mConfigFile As String = String.Empty
     Public Sub New(ByVal ConnectionString As String, ByVal ConfigFile As String)
         MyBase.New(ConnectionString, "Preparação de Produtos", "Preparacoes", "Data",
                    {"Id", "Data", "Documento", "Artigo", "Quantidade", "Estado"},
                    {"Nº", "Data", "Documento", "Artigo", "Quantidade", "Estado"})
-        mConfigFile = ConfigFile
     End Sub
 End Class
 
