@@ -42,11 +42,11 @@ Public Class FrmViewOperacoes
             ' CallerId is still in the data source but is not shown.
             gridGroupingControl1.TableDescriptor.VisibleColumns.Remove("CallerId")
             gridGroupingControl1.TableDescriptor.Columns("Id").HeaderText = "Nº"
-            gridGroupingControl1.TableDescriptor.Columns("DataCriacao").Appearance.AnyRecordFieldCell.Format = "dd/MM/yyyy hh:mm:ss"
+            gridGroupingControl1.TableDescriptor.Columns("DataCriacao").Appearance.AnyRecordFieldCell.Format = "dd/MM/yyyy HH:mm:ss"
             gridGroupingControl1.TableDescriptor.Columns("DataCriacao").HeaderText = "Data Criação"
             gridGroupingControl1.TableDescriptor.Columns("DataCriacao").Appearance.AnyRecordFieldCell.ShowButtons = GridShowButtons.Hide
             gridGroupingControl1.TableDescriptor.Columns("DataCriacao").Width = 130
-            gridGroupingControl1.TableDescriptor.Columns("DataOpercao").Appearance.AnyRecordFieldCell.Format = "dd/MM/yyyy hh:mm:ss"
+            gridGroupingControl1.TableDescriptor.Columns("DataOpercao").Appearance.AnyRecordFieldCell.Format = "dd/MM/yyyy HH:mm:ss"
             gridGroupingControl1.TableDescriptor.Columns("DataOpercao").HeaderText = "Data Operação"
             gridGroupingControl1.TableDescriptor.Columns("DataOpercao").Appearance.AnyRecordFieldCell.ShowButtons = GridShowButtons.Hide
             gridGroupingControl1.TableDescriptor.Columns("DataOpercao").Width = 130
