@@ -11,9 +11,17 @@ Public Class SearchRulesTests
         Return dt.Select("Tabela = 'DOCGCCAB' AND Coluna = '" & coluna & "'")(0)
     End Function
 
+    ''' <summary>
+    ''' The search's result; a message box for a failed search is answered, and leaves it empty.
+    ''' </summary>
+    Private Function Search(ByVal dt As DataTable) As DataTable
+        Dim res As DataTable = Nothing
+        Answering("OK", Sub() res = mSearch.ResultsDocComGet(DocSearch.QuerysDefenition.DocumentosComerciaisVendaCab, 0, dt))
+        Return res
+    End Function
+
     Private Function Numbers(ByVal dt As DataTable) As String
-        Dim res As DataTable = mSearch.ResultsDocComGet(DocSearch.QuerysDefenition.DocumentosComerciaisVendaCab, 0, dt)
-        Return String.Join(",", res.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0))).OrderBy(Function(n) n))
+        Return String.Join(",", Search(dt).Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0))).OrderBy(Function(n) n))
     End Function
 
     <Theory>
@@ -43,6 +51,33 @@ Public Class SearchRulesTests
     End Sub
 
     <Fact>
+    Public Sub WithNothingShownOrFilteredTheHeaderColumnsOfEveryDocumentShow()
+        Dim res As DataTable = Search(Definitions())
+        Assert.Equal({"DATA", "TPDOC", "SERIE", "NNUMDOC", "TERCEIRO", "ANO"}, res.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName).ToArray())
+        Assert.Equal(4, res.Rows.Count)
+
+        Dim dt As DataTable = Definitions()
+        Row(dt, "NNUMDOC")("Visivel") = True
+        Row(dt, "NOME")("Comando") = 3
+        Row(dt, "SERIE")("Comando") = 1
+        Row(dt, "SERIE")("Filtro") = "A"
+        Assert.Equal("1,2,3", Numbers(dt))
+    End Sub
+
+    <Fact>
+    Public Sub JoinedTablesMatchEachDocument()
+        Dim dt As DataTable = Definitions()
+        Row(dt, "NNUMDOC")("Visivel") = True
+        For Each tabela As String In {"SET", "TPD", "SER", "STR"}
+            Dim dr As DataRow = dt.Select("TabelaAlias = '" & tabela & "' AND Coluna = 'DESCRICAO'")(0)
+            dr("Visivel") = True
+            dr("ColunaAlias") = tabela
+        Next
+        Dim shown = Search(dt).Rows.Cast(Of DataRow)().OrderBy(Function(r) CInt(r(0))).Select(Function(r) String.Join("|", r.ItemArray))
+        Assert.Equal({"1|Sede|Fatura|Série A|", "2|Sede|Fatura|Série A|", "3|Sede|Nota de Crédito|Série A|", "7|Armazém|Guia de Remessa|Série B|"}, shown)
+    End Sub
+
+    <Fact>
     Public Sub QuotesInValuesBracketsInAliasesAndQuotedRangeLimitsAreKept()
         Dim dt As DataTable = Definitions()
         Row(dt, "NNUMDOC")("Visivel") = True
@@ -52,13 +87,13 @@ Public Class SearchRulesTests
         Row(dt, "NOME")("Filtro") = "O'Neil Lda"
         Row(dt, "NNUMDOC")("Comando") = 9
         Row(dt, "NNUMDOC")("Filtro") = "'1' e '3'"
-        Dim res As DataTable = mSearch.ResultsDocComGet(DocSearch.QuerysDefenition.DocumentosComerciaisVendaCab, 0, dt)
+        Dim res As DataTable = Search(dt)
         Assert.Equal({"NNUMDOC", "Nome [cliente]"}, res.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName).ToArray())
         Assert.Equal("O'Neil Lda", CStr(res.Rows.Cast(Of DataRow)().Single()(1)))
     End Sub
 
     <Fact>
-    Public Sub ASavedQueryKeepsItsFiltersButNotColumnsThatAreOnlyShown()
+    Public Sub ASavedQueryKeepsItsFiltersShownColumnsAndAliases()
         Connector().SysCreateTables()
         Dim user As String = "teste" & Guid.NewGuid().ToString("N")
         Scalar("INSERT INTO [velvovo_SysUser] ([User]) VALUES (@p0)", user)
@@ -74,7 +109,15 @@ Public Class SearchRulesTests
         Dim back As DataTable = mSearch.QueryDefJoinWithUserQry(Definitions(), id)
         Dim nome As DataRow = Row(back, "NOME")
         Assert.Equal({"3", "Loja Lisboa Norte , O'Neil Lda", "Cliente <nome> & Cª", "True"}, {nome("Comando").ToString(), nome("Filtro").ToString(), nome("ColunaAlias").ToString(), nome("Visivel").ToString()})
-        Assert.False(CBool(Row(back, "ANO")("Visivel")))
+        Assert.True(CBool(Row(back, "ANO")("Visivel")))
+
+        dt = Definitions()
+        Row(dt, "ANO")("ColunaAlias") = "Ano fiscal"
+        Row(dt, "ANO")("Visivel") = True
+        mSearch.QuerysUtilizadorInsereQuery(user, DocSearch.QuerysDefenition.DocumentosComerciaisVendaCab, "Colunas", False, False, dt)
+        id = mSearch.QuerysUtilizador(user, DocSearch.QuerysDefenition.DocumentosComerciaisVendaCab).Select("Nome = 'Colunas'")(0)("Id").ToString()
+        back = mSearch.QueryDefJoinWithUserQry(Definitions(), id)
+        Assert.Equal({"Ano fiscal", "True"}, {Row(back, "ANO")("ColunaAlias").ToString(), Row(back, "ANO")("Visivel").ToString()})
     End Sub
 
     <Fact>

@@ -124,7 +124,7 @@ Public Class DocSearch
                 dtQry = QueryUtilizadorByIdGet(userqryId)
 
                 ' An unknown id leaves dtQry empty, so Rows(0) throws and the Catch returns
-                ' Nothing instead of dtBase.
+                ' dtBase as it is.
                 Dim drQry As DataRow = dtQry.Rows(0)
                 qrycontent = drQry("Comando").ToString()
 
@@ -173,7 +173,7 @@ Public Class DocSearch
             End If
 
         Catch ex As Exception
-
+            dt = dtBase
         End Try
 
         Return dt
@@ -309,7 +309,7 @@ Public Class DocSearch
 
                     ' Any non-empty extension name adds the table under alias CPL.
                     If mExtensaoDocComVendasCab <> String.Empty Then
-                        dt.Rows.Add("VENDEDOR", "CPL", "Extensão")
+                        dt.Rows.Add(mExtensaoDocComVendasCab, "CPL", "Extensão")
                     End If
 
             End Select
@@ -438,26 +438,27 @@ Public Class DocSearch
                     sTabela = drList0("TabelaAlias").ToString()
 
 
-                    sJoin = "LEFT OUTER JOIN  " + drList0("Tabela").ToString() + " AS " + sTabela + vbNewLine
+                    ' Bracketed, because SET is a T-SQL keyword.
+                    sJoin = "LEFT OUTER JOIN  " + drList0("Tabela").ToString() + " AS " + SqlNome(sTabela) + vbNewLine
 
 
                     Select Case sTabela
                         '-----'-----'-----'-----
                         'JOINS Documentos Comerciais - Cabeçalho
                         Case "SET"      'SETORES
-                            'sem join
+                            sJoin += vbTab + "ON " + SqlNome(sTabela) + ".CODIGO = CAB.SECTOR " + vbNewLine
 
                         Case "TPD"      'TIPO DOCUMENTO
-                            'sem join
+                            sJoin += vbTab + "ON " + sTabela + ".CODIGO = CAB.TPDOC " + vbNewLine
 
                         Case "SER"      'SERIE DO TIPO DE DOCUMENTO
-                            'sem join
+                            sJoin += vbTab + "ON " + sTabela + ".CODIGO = CAB.SERIE " + vbNewLine
 
                         Case "CLI", "FRN"
                             sJoin += vbTab + "ON " + sTabela + ".CODIGO = CAB.TERCEIRO " + vbNewLine
 
                         Case "STR"      'SETORES COMO TERCEIROS
-                            'sem join
+                            sJoin += vbTab + "ON " + sTabela + ".CODIGO = CAB.TERCEIRO " + vbNewLine
 
                         Case "MOE"      'MOEDAS
                             sJoin += vbTab + "ON " + sTabela + ".CODIGO = CAB.MOEDA " + vbNewLine
@@ -505,7 +506,7 @@ Public Class DocSearch
                         Case "CPLART"
                             'sem join
 
-                        Case "CPLCB"
+                        Case "CPLCB", "CPL"
                             sJoin += vbTab + "ON " + sTabela + ".ANO = CAB.ANO AND " + sTabela + ".TIPODOC = CAB.TPDOC AND " + sTabela + ".SERIE = CAB.SERIE AND " + sTabela + ".NDOC = CAB.NNUMDOC " + vbNewLine
 
                     End Select
@@ -636,7 +637,8 @@ Public Class DocSearch
 
                     End Select
 
-                    cmdWhere = cmdWhere + cmd + " AND "
+                    ' A command left without a filter adds no condition.
+                    If cmd <> String.Empty Then cmdWhere = cmdWhere + cmd + " AND "
 
                 Next
 
@@ -689,8 +691,8 @@ Public Class DocSearch
     End Function
 
     ''' <summary>
-    ''' Returns a DataTable typed as Object. On any database error the empty table is returned. A
-    ''' Top of 0 means no row limit.
+    ''' Returns a DataTable typed as Object. On any database error the error is shown and the empty
+    ''' table is returned. A Top of 0 means no row limit.
     ''' </summary>
     Public Function ResultsDocComGet(ByVal Tipo As QuerysDefenition, ByVal Top As Integer, ByVal dtQuery As DataTable) As Object
 
@@ -702,9 +704,11 @@ Public Class DocSearch
         Dim sql As String = String.Empty
 
 
+        ' The header columns are shown when no column is marked visible.
         sCols = "CAB.DATA, CAB.TPDOC, CAB.SERIE, CAB.NNUMDOC, CAB.TERCEIRO, CAB.ANO " + vbNewLine
 
-        sCols = ResultsBuildColumns(Tipo, dtQuery) + vbNewLine
+        Dim sVisiveis As String = ResultsBuildColumns(Tipo, dtQuery)
+        If sVisiveis.Length > 0 Then sCols = sVisiveis + vbNewLine
         sWhere = ResultsBuildWhere(Tipo, dtQuery) + vbNewLine
         sJoins = ResultsBuildJoins(Tipo, dtQuery) + vbNewLine
 
@@ -739,7 +743,7 @@ Public Class DocSearch
             End Using
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Pesquisa Documentos Comerciais")
         Finally
 
         End Try
@@ -880,16 +884,17 @@ Public Class DocSearch
         Dim xmlqry As String = String.Empty
 
         ' The two inserts use separate connections and no transaction. If the second fails, the
-        ' search row stays unlinked and the error is swallowed.
+        ' search row stays unlinked and the error is shown.
         Try
 
             dt = UserFromNameGet(sUser)
 
-            ' An unknown user leaves UserId empty.
+            ' An unknown user leaves UserId empty, and nothing is saved.
             If dt.Rows.Count > 0 Then
                 Dim dr As DataRow = dt.Rows(0)
                 UserId = dr("Id").ToString()
             End If
+            If UserId = String.Empty Then Throw New Exception("Utilizador <" + sUser + "> não existe.")
 
 
             ' Renames the caller's table as a side effect. The XML is still written under "UQ".
@@ -920,7 +925,7 @@ Public Class DocSearch
                 cmd.Connection = cnn
                 cmd.Parameters.AddWithValue("@UserId", UserId)
                 cmd.Parameters.AddWithValue("@QuestaoId", QueryId)
-                cmd.Parameters.AddWithValue("@Default", -1)
+                cmd.Parameters.AddWithValue("@Default", If(bDefault, -1, 0))
                 cnn.Open()
                 QueryId = CType(cmd.ExecuteScalar(), Integer)
                 cnn.Close()
@@ -928,7 +933,7 @@ Public Class DocSearch
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Pesquisa Documentos Comerciais")
 
         Finally
 
@@ -1027,12 +1032,14 @@ Public Class DocSearch
 
 
         Try
-            ' Only rows with a filter (Comando <> 0) are stored, so a column that is only visible
-            ' is not saved. When no row is filtered, CopyToDataTable throws, the Catch swallows
-            ' it, and an empty string is returned.
-            Dim rows As DataRow() = dtqryuser.Select("Comando <> 0")
+            ' Rows with a filter, a visible column or an alias are stored. With none of them the
+            ' XML holds no rows and loads back as the base definition.
+            Dim rows As DataRow() = dtqryuser.Select("Comando <> 0 OR Visivel = True OR ColunaAlias <> Coluna")
 
-            Dim dt As DataTable = rows.CopyToDataTable()
+            Dim dt As DataTable = dtqryuser.Clone()
+            For Each row As DataRow In rows
+                dt.ImportRow(row)
+            Next
 
             Dim writer As System.IO.StringWriter = New System.IO.StringWriter()
 

@@ -81,6 +81,8 @@ Public Class FrmPesqDocumentos
         GridGroupingControl1.TableDescriptor.GroupedColumns.Clear()
         GridGroupingControl1.DataSource = Nothing
         GridGroupingControl1.DataSource = dt
+        ' The edited marks belong to the rows just replaced.
+        mAlterados.Clear()
 
         ' These columns stay in the DataTable and are only hidden. Id is still read from records
         ' to track edits.
@@ -114,6 +116,7 @@ Public Class FrmPesqDocumentos
         GridGroupingControl1.GridVisualStyles = GridVisualStyles.Office2010Black
         GridGroupingControl1.GridOfficeScrollBars = OfficeScrollBars.Metro
 
+        RemoveHandler GridGroupingControl1.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth
         AddHandler GridGroupingControl1.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth
 
         ' Assumes the definition table yields at least one TabelaDescr group.
@@ -237,7 +240,7 @@ Public Class FrmPesqDocumentos
 
     Private Sub GridGroupingControl1_TableControlCurrentCellShowingDropDown(sender As Object, e As GridTableControlCurrentCellShowingDropDownEventArgs) _
         Handles GridGroupingControl1.TableControlCurrentCellShowingDropDown
-        Dim frmFilt As FrmSaveAs = New FrmSaveAs
+        Dim frmFilt As FrmFiltro = New FrmFiltro
         Dim ccell As GridCurrentCell = GridGroupingControl1.TableControl.CurrentCell
         Dim tbStyle As Grouping.GridTableCellStyleInfo = e.TableControl.GetTableViewStyleInfo(ccell.RowIndex, ccell.ColIndex)
         Dim lValue As String = ccell.Renderer.ControlText
@@ -246,13 +249,18 @@ Public Class FrmPesqDocumentos
                 Dim colN As String = tbStyle.TableCellIdentity.Column.Name
                 Select Case colN
                     Case "Filtro"
-                        frmFilt.Text = lValue
-                        frmFilt.ShowDialog()
+                        frmFilt.Comando = GridGroupingControl1.Table.CurrentRecord.GetValue("Comando").ToString
+                        frmFilt.SetValuesFromString(lValue)
+                        If frmFilt.ShowDialog() = DialogResult.OK Then
+                            GridGroupingControl1.Table.CurrentRecord.SetValue("Filtro", frmFilt.GetValuesToString())
+                        End If
                     Case Else
                 End Select
             End If
         Catch ex As Exception
 
+        Finally
+            frmFilt.Dispose()
         End Try
 
     End Sub
@@ -442,11 +450,13 @@ Public Class FrmPesqDocumentos
                 Else
                     Search.QuerysUtilizadorInsereQuery(mUser, DocSearch.QuerysDefenition.DocumentosComerciaisVendaCab, frmS.NovoNome, frmS.QuestaoDefault, frmS.QuestaoPrivada, dtQuery)
                     lSave = True
+                    ' Reloads the list, as after a removal.
+                    FrmRefresh()
                     Exit Do
                 End If
             End If
         Loop
-        frmS.Close()
+        frmS.Dispose()
 
     End Sub
 

@@ -13,14 +13,14 @@ Public Class SyncfusionHelper
             If (frmparent IsNot Nothing) Then
                 frmparent.Cursor = Cursors.WaitCursor
             End If
-            Dim ggce As New Global.Syncfusion.GroupingGridExcelConverter.GroupingGridExcelConverterControl
-            ggce.ExportBorders = True
-            ggce.ExportStyle = False ' nao faz a cor a preto
-            ggce.ExportPreviewRows = False
-            ggce.ExportGroupPlusMinus = False
-            ggce.ExportRecordPlusMinus = False
-            ggce.GroupingGridToExcel(ggc, sFileName)
-            ggce.Dispose()
+            Using ggce As New Global.Syncfusion.GroupingGridExcelConverter.GroupingGridExcelConverterControl
+                ggce.ExportBorders = True
+                ggce.ExportStyle = False ' nao faz a cor a preto
+                ggce.ExportPreviewRows = False
+                ggce.ExportGroupPlusMinus = False
+                ggce.ExportRecordPlusMinus = False
+                ggce.GroupingGridToExcel(ggc, sFileName)
+            End Using
             If (frmparent IsNot Nothing) Then
                 ' Reset before the question box so it is not shown with a wait cursor; Finally
                 ' resets it again on error.
@@ -76,6 +76,7 @@ Public Class SyncfusionHelper
             e.Graphics.DrawLine(printPen, New Point(bounds.Left, bounds.Bottom - 5), New Point(bounds.Right, bounds.Bottom - 5))
 
             MyFontTitle.Dispose()
+            MyFontBrush.Dispose()
             DrawTitle.Dispose()
             printPen.Dispose()
         Catch ex As Exception
@@ -145,13 +146,16 @@ Public Class SyncfusionHelper
                 Dim pdiag As New PrintPreviewDialog()
                 pdiag.Document = printDoc
                 pdiag.ShowDialog()
+                pdiag.Dispose()
             Else
                 Dim pd As New PrintDialog()
                 pd.Document = printDoc
                 If (pd.ShowDialog() = DialogResult.OK) Then
                     printDoc.Print()
                 End If
+                pd.Dispose()
             End If
+            printDoc.Dispose()
 
 
         Catch ex As Exception

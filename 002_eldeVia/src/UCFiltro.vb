@@ -34,6 +34,7 @@ Public Class UCFiltro
         Else
             MsgBox("OK")
         End If
+        ff.Dispose()
     End Sub
 
     Private Sub TextBox1_Validated(sender As Object, e As EventArgs) Handles TextBox1.Validated
