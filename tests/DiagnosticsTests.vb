@@ -6,12 +6,16 @@ Public Class DiagnosticsTests
 
     <Fact>
     Public Sub OperacoesListsSinceTwoMonthsWithLabelsAndRemovesTheSelectedRow()
+        Dim tarde As Date = Today.AddHours(15.5)
+        Scalar("INSERT INTO UX_velvovoRTLOperations ([CallerId],[DataCriacao],[DataOpercao],[ComandoTxt],[ComandoRes],[ComandoStatus],[ComandoId]) VALUES ('PDA03', @p0, @p0, 'Cliente 0003', 'OK', 2, 140)", tarde)
         Dim f As dalleNo.Form1 = StartMainForm()
         Try
             Command(f, "Diagnósticos", "Operações")
             Dim dgv As DataGridView = View(f, "gridGroupingControl1")
             Dim headers As String() = dgv.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText).ToArray()
             Assert.Equal({"Nº", "Data Criação", "Comando", "Estado", "Resposta", "Data Operação", "Questão"}, headers)
+            Assert.Contains(tarde.ToString("dd/MM/yyyy HH:mm:ss"), Column(dgv, "Data Criação"))
+            Assert.Contains(tarde.ToString("dd/MM/yyyy HH:mm:ss"), Column(dgv, "Data Operação"))
             Dim before As Integer = CInt(Scalar("SELECT COUNT(*) FROM UX_velvovoRTLOperations WHERE DataCriacao >= DATEADD(month, -2, GETDATE())"))
             Assert.Equal(before, dgv.Rows.Count)
             Assert.Contains("143-Documento-Inserção", Column(dgv, "Comando"))

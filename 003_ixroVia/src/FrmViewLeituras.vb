@@ -125,6 +125,7 @@ Public Class FrmViewLeituras
             gridGroupingControl1.GridVisualStyles = Syncfusion.Windows.Forms.GridVisualStyles.Metro
             gridGroupingControl1.GridOfficeScrollBars = Syncfusion.Windows.Forms.OfficeScrollBars.Metro
             gridGroupingControl1.WantTabKey = False
+            RemoveHandler gridGroupingControl1.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth
             AddHandler gridGroupingControl1.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth
             gridGroupingControl1.TopLevelGroupOptions.ShowFilterBar = True
             ' Cells stay read-only, so the combo columns only turn codes into labels.

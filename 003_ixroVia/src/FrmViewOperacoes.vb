@@ -91,6 +91,7 @@ Public Class FrmViewOperacoes
             gridGroupingControl1.GridVisualStyles = GridVisualStyles.Office2016Colorful
             gridGroupingControl1.GridOfficeScrollBars = OfficeScrollBars.Metro
             gridGroupingControl1.WantTabKey = False
+            RemoveHandler gridGroupingControl1.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth
             AddHandler gridGroupingControl1.TableModel.QueryColWidth, AddressOf TableModel_QueryColWidth
 
             gridGroupingControl1.TopLevelGroupOptions.ShowFilterBar = True
