@@ -10,7 +10,9 @@ Public Module HelpDb
     Public DbPassword As String = String.Empty
 
     Public Function DbSysBuildConnectionString() As String
-        Return String.Format(Connstr, DbServer, DbDataBase, DbUserId, DbPassword)
+        ' SqlConnectionStringBuilder põe entre aspas o valor que traz ";".
+        Dim vBuilder As New SqlConnectionStringBuilder(String.Format(Connstr, "", "", "", "")) With {.DataSource = DbServer, .InitialCatalog = DbDataBase, .UserID = DbUserId, .Password = DbPassword}
+        Return vBuilder.ConnectionString
     End Function
 
     Public Function ServiceOperationGenericGet(ByVal filtro As String, ByVal ordem As String) As DataTable

@@ -5,8 +5,8 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class DbXRTLConnector
     ''' <summary>
-    ''' Placeholders {0} to {3} are server, database, user id and password, in the order passed to
-    ''' String.Format below. SQL Server authentication is used.
+    ''' The keywords of the connection; server, database, user id and password are filled in by
+    ''' the builder below, which quotes each value. SQL Server authentication is used.
     ''' </summary>
     Const Connstr As String = "data source={0};initial catalog={1};persist security info=True;user id={2};password={3};"
 
@@ -41,7 +41,8 @@ Public Class DbXRTLConnector
     ''' </summary>
     Public Function DbSysBuildConnectionString() As String
         Dim rVar As String = String.Empty
-        rVar = String.Format(Connstr, DbServer, DbDataBase, DbUserId, DbPassword)
+        Dim vBuilder As New SqlConnectionStringBuilder(String.Format(Connstr, "", "", "", "")) With {.DataSource = DbServer, .InitialCatalog = DbDataBase, .UserID = DbUserId, .Password = DbPassword}
+        rVar = vBuilder.ConnectionString
         Return rVar
     End Function
 

@@ -77,10 +77,9 @@ Public Class FrmConfigSqlServer
 
             Dim vConnString As String = ""
 
-            vConnString = vConnString + "Data Source=" & server & ";"
-            vConnString = vConnString + "Initial catalog=;"
-            vConnString = vConnString + "User Id=" & username & ";"
-            vConnString = vConnString + "Password=" & password & ";"
+            ' The builder quotes each value, so a ";" in a name or password stays in that value.
+            Dim vBuilder As New SqlConnectionStringBuilder With {.DataSource = server, .InitialCatalog = "", .UserID = username, .Password = password}
+            vConnString = vBuilder.ConnectionString
 
             Dim vConnection As New SqlConnection(vConnString)
             vConnection.Open()
@@ -152,24 +151,24 @@ Public Class FrmConfigSqlServer
         Try
             Dim vConnString As String = ""
 
-            vConnString = vConnString + "Data Source=" & server & ";"
-            vConnString = vConnString + "Initial catalog=;"
-            vConnString = vConnString + "User Id=" & username & ";"
-            vConnString = vConnString + "Password=" & password & ";"
+            ' The builder quotes each value, so a ";" in a name or password stays in that value.
+            Dim vBuilder As New SqlConnectionStringBuilder With {.DataSource = server, .InitialCatalog = "", .UserID = username, .Password = password}
+            vConnString = vBuilder.ConnectionString
 
-            Dim vConnection As New SqlConnection(vConnString)
+            Using vConnection As New SqlConnection(vConnString)
 
-            vConnection.Open()
-            Dim vCmdStr As String = "sp_Databases"
-            Dim vCmd As New SqlCommand(vCmdStr, vConnection)
-            vCmd.CommandType = CommandType.StoredProcedure
-            Dim vDataReader As SqlDataReader = vCmd.ExecuteReader()
+                vConnection.Open()
+                Dim vCmdStr As String = "sp_Databases"
+                Dim vCmd As New SqlCommand(vCmdStr, vConnection)
+                vCmd.CommandType = CommandType.StoredProcedure
+                Dim vDataReader As SqlDataReader = vCmd.ExecuteReader()
 
-            While (vDataReader.Read() = True)
-                ret.Add(CType(vDataReader("Database_Name"), String))
-            End While
-            ret.Add(cBasesDados)
-            vConnection.Close()
+                While (vDataReader.Read() = True)
+                    ret.Add(CType(vDataReader("Database_Name"), String))
+                End While
+                ret.Add(cBasesDados)
+                vConnection.Close()
+            End Using
 
         Catch ex As Exception
             Throw (ex)
@@ -186,15 +185,17 @@ Public Class FrmConfigSqlServer
 
             Dim CommandStr As String
             CommandStr = "data source={0};initial catalog={1};persist security info=True;user id={2};password={3};"
-            Dim connStr As String = String.Format(CommandStr, server, "", username, password)
+            Dim vBuilder As New SqlConnectionStringBuilder(String.Format(CommandStr, "", "", "", "")) With {.DataSource = server, .UserID = username, .Password = password}
+            Dim connStr As String = vBuilder.ConnectionString
 
             Dim A As Byte = 0
-            Dim SqlConn As SqlConnection = New SqlConnection(connStr)
-            Dim SqlAltConn As SqlCommand = New SqlCommand("SELECT COUNT (*) FROM sys.sysdatabases where name=@name ", SqlConn)
-            SqlAltConn.Parameters.AddWithValue("@name", If(Database, String.Empty))
-            SqlConn.Open()
-            A = SqlAltConn.ExecuteScalar
-            SqlConn.Close()
+            Using SqlConn As SqlConnection = New SqlConnection(connStr)
+                Dim SqlAltConn As SqlCommand = New SqlCommand("SELECT COUNT (*) FROM sys.sysdatabases where name=@name ", SqlConn)
+                SqlAltConn.Parameters.AddWithValue("@name", If(Database, String.Empty))
+                SqlConn.Open()
+                A = SqlAltConn.ExecuteScalar
+                SqlConn.Close()
+            End Using
 
             ret = (A <> 0)
 
@@ -208,13 +209,14 @@ Public Class FrmConfigSqlServer
     End Function
 
     Private Sub cbxBds_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxBds.SelectedIndexChanged
+        ' A call made while the list loads returns before the Try, so its Finally leaves the
+        ' flag and the cursor to the load.
+        If mloading Then
+            Return
+        End If
         Try
             Cursor = Cursors.WaitCursor
-            If mloading Then
-                Return
-            Else
-                mloading = True
-            End If
+            mloading = True
 
             If cbxBds.Text = cBasesDados Then
                 cbxBds.DataSource = Nothing
@@ -223,7 +225,7 @@ Public Class FrmConfigSqlServer
             mloading = False
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Configuração Servidor SQL")
         Finally
             mloading = False
             Cursor = Cursors.Default
