@@ -45,14 +45,14 @@ Public Class Form1
     Private mPrinterLogoFile As String = String.Empty
 
     ''' <summary>
-    ''' Only one embedded screen lives in pnlBody at a time: the current one is removed first, then
+    ''' Only one embedded screen lives in pnlBody at a time: the current one is disposed first, then
     ''' the chosen one is added and docked to fill.
     ''' </summary>
     Private Sub OnComandoSelected(ByVal CommandId As String)
 
         'eliminar form corrente da pnlBody
         If pnlBody.Controls.Count > 0 Then
-            pnlBody.Controls.RemoveAt(0)
+            pnlBody.Controls(0).Dispose()
         End If
 
         ' VB Case blocks do not fall through, so "0", "1" and "3" do nothing and only "4" shows
@@ -423,7 +423,14 @@ Public Class Form1
 
             'Add to the existing event handlers. This allows to customize
             'additionally the header and footer for each page.
-            AddHandler pd.DrawGridPrintHeader, AddressOf pd_DrawGridPrintHeader
+            ' Each document keeps the title and logo it was opened with, since its pages render later.
+            Dim titulo As String = mPrinterTitulo
+            Dim logo As String = mPrinterLogoFile
+            AddHandler pd.DrawGridPrintHeader, Sub(s, ev)
+                                                   mPrinterTitulo = titulo
+                                                   mPrinterLogoFile = logo
+                                                   pd_DrawGridPrintHeader(s, ev)
+                                               End Sub
             AddHandler pd.DrawGridPrintFooter, AddressOf pd_DrawGridPrintFooter
 
             'Print Preview dialog
@@ -457,6 +464,7 @@ Public Class Form1
             Dim drawingLogo As New PointF(e.DrawRectangle.Width - drawingSize.Width - 20, rc.Y + 5)
             Dim bmpLogo As New Bitmap(mPrinterLogoFile)
             e.Graphics.DrawImage(bmpLogo, New RectangleF(drawingLogo, drawingSize))
+            bmpLogo.Dispose()
         End If
 
         'titulo
@@ -477,6 +485,7 @@ Public Class Form1
         e.Graphics.DrawLine(p, New Point(rc.Left, rc.Bottom - 5), New Point(rc.Right, rc.Bottom - 5))
 
         font.Dispose()
+        solidBrush.Dispose()
         format.Dispose()
         p.Dispose()
     End Sub
