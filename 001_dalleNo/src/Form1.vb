@@ -217,7 +217,7 @@ Public Class Form1
         Dim comandos As New Comandos
         For Each cmd As Comando In comandos.ListaComandos
             Dim btAdv1 As New Syncfusion.Windows.Forms.ButtonAdv
-            btAdv1.BackColor = System.Drawing.Color.FromArgb(CType(CType(103, Byte), Integer), CType(CType(103, Byte), Integer), CType(CType(103, Byte), Integer))
+            btAdv1.BackColor = System.Drawing.Color.FromArgb(103, 103, 103)
             btAdv1.BeforeTouchSize = New System.Drawing.Size(145, 81)
             btAdv1.FlatAppearance.BorderSize = 0
             btAdv1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
@@ -288,7 +288,7 @@ Public Class Form1
         Next
         ' sender must be a ButtonAdv; any other control makes this assignment throw.
         oButton = sender
-        oButton.BackColor = System.Drawing.Color.FromArgb(CType(CType(66, Byte), Integer), CType(CType(131, Byte), Integer), CType(CType(222, Byte), Integer))
+        oButton.BackColor = System.Drawing.Color.FromArgb(66, 131, 222)
 
         OnComandoSelected(oButton.Tag.ToString)
 
@@ -383,9 +383,7 @@ Public Class Form1
                     .ExportPreviewRows = False
                     .ExportGroupPlusMinus = False
                     .ExportRecordPlusMinus = False
-                    Dim opt = New Syncfusion.GridExcelConverter.ConverterOptions
-                    opt = 0
-                    .GroupingGridToExcel(grd, SaveFileDialog1.FileName, opt)
+                    .GroupingGridToExcel(grd, SaveFileDialog1.FileName, Syncfusion.GridExcelConverter.ConverterOptions.Default)
                     .Dispose()
 
 
