@@ -2,8 +2,6 @@
 ''' Ligação partilhada à base de dados (preenchida no arranque) e acesso às tabelas de diagnóstico.
 ''' </summary>
 Public Module HelpDb
-    Const Connstr As String = "data source={0};initial catalog={1};persist security info=True;user id={2};password={3};"
-
     Public DbServer As String = String.Empty
     Public DbDataBase As String = String.Empty
     Public DbUserId As String = String.Empty
@@ -11,7 +9,7 @@ Public Module HelpDb
 
     Public Function DbSysBuildConnectionString() As String
         ' SqlConnectionStringBuilder põe entre aspas o valor que traz ";".
-        Dim vBuilder As New SqlConnectionStringBuilder(String.Format(Connstr, "", "", "", "")) With {.DataSource = DbServer, .InitialCatalog = DbDataBase, .UserID = DbUserId, .Password = DbPassword}
+        Dim vBuilder As New SqlConnectionStringBuilder With {.DataSource = DbServer, .InitialCatalog = DbDataBase, .PersistSecurityInfo = True, .UserID = DbUserId, .Password = DbPassword}
         Return vBuilder.ConnectionString
     End Function
 

@@ -4,11 +4,6 @@ Imports System.Data.SqlClient
 ''' Connector para a BaseDados XRTL
 ''' </summary>
 Public Class DbXRTLConnector
-    ''' <summary>
-    ''' The keywords of the connection; server, database, user id and password are filled in by
-    ''' the builder below, which quotes each value. SQL Server authentication is used.
-    ''' </summary>
-    Const Connstr As String = "data source={0};initial catalog={1};persist security info=True;user id={2};password={3};"
 
 #Region "Propriedades"
 
@@ -41,7 +36,9 @@ Public Class DbXRTLConnector
     ''' </summary>
     Public Function DbSysBuildConnectionString() As String
         Dim rVar As String = String.Empty
-        Dim vBuilder As New SqlConnectionStringBuilder(String.Format(Connstr, "", "", "", "")) With {.DataSource = DbServer, .InitialCatalog = DbDataBase, .UserID = DbUserId, .Password = DbPassword}
+        ' The builder quotes each value, so a ";" in a name or password stays in that value. SQL
+        ' Server authentication is used.
+        Dim vBuilder As New SqlConnectionStringBuilder With {.DataSource = DbServer, .InitialCatalog = DbDataBase, .PersistSecurityInfo = True, .UserID = DbUserId, .Password = DbPassword}
         rVar = vBuilder.ConnectionString
         Return rVar
     End Function

@@ -183,21 +183,19 @@ Public Class FrmConfigSqlServer
         Dim ret As Boolean = False
         Try
 
-            Dim CommandStr As String
-            CommandStr = "data source={0};initial catalog={1};persist security info=True;user id={2};password={3};"
-            Dim vBuilder As New SqlConnectionStringBuilder(String.Format(CommandStr, "", "", "", "")) With {.DataSource = server, .UserID = username, .Password = password}
+            Dim vBuilder As New SqlConnectionStringBuilder With {.DataSource = server, .PersistSecurityInfo = True, .UserID = username, .Password = password}
             Dim connStr As String = vBuilder.ConnectionString
 
-            Dim A As Byte = 0
+            Dim nBases As Byte = 0
             Using SqlConn As SqlConnection = New SqlConnection(connStr)
-                Dim SqlAltConn As SqlCommand = New SqlCommand("SELECT COUNT (*) FROM sys.sysdatabases where name=@name ", SqlConn)
-                SqlAltConn.Parameters.AddWithValue("@name", If(Database, String.Empty))
+                Dim SqlCmd As SqlCommand = New SqlCommand("SELECT COUNT (*) FROM sys.sysdatabases where name=@name ", SqlConn)
+                SqlCmd.Parameters.AddWithValue("@name", If(Database, String.Empty))
                 SqlConn.Open()
-                A = SqlAltConn.ExecuteScalar
+                nBases = SqlCmd.ExecuteScalar
                 SqlConn.Close()
             End Using
 
-            ret = (A <> 0)
+            ret = (nBases <> 0)
 
         Catch ex As Exception
             Throw (ex)
