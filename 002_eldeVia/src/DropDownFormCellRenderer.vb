@@ -29,13 +29,13 @@ Public Class DropDownFormCellRenderer
     Protected Overrides Sub OnButtonClicked(rowIndex As Integer, colIndex As Integer, button As Integer)
         MyBase.Grid.CurrentCell.MoveTo(rowIndex, colIndex)
 
-        ddForm.SetValuesFromString(MyBase.Grid.Model(rowIndex, colIndex).[Text])
+        ddForm.SetValuesFromString(MyBase.Grid.Model(rowIndex, colIndex).Text)
         ' The command comes from the cell immediately to the left, so this cell cannot sit in the
         ' first column.
-        ddForm.Comando = MyBase.Grid.Model(rowIndex, colIndex - 1).[Text]
+        ddForm.Comando = MyBase.Grid.Model(rowIndex, colIndex - 1).Text
         ' Columns 2 and 3 hold the column alias and name.
-        ddForm.ColunaAlias = MyBase.Grid.Model(rowIndex, 2).[Text]
-        ddForm.Coluna = MyBase.Grid.Model(rowIndex, 3).[Text]
+        ddForm.ColunaAlias = MyBase.Grid.Model(rowIndex, 2).Text
+        ddForm.Coluna = MyBase.Grid.Model(rowIndex, 3).Text
 
         Dim r As Rectangle = MyBase.Grid.RangeInfoToRectangle(GridRangeInfo.Cell(rowIndex, colIndex))
         ' The rectangle is in grid client coordinates; the form needs screen coordinates, just
@@ -44,7 +44,7 @@ Public Class DropDownFormCellRenderer
 
         ' Cancelling leaves the cell text unchanged.
         If ddForm.ShowDialog() = DialogResult.OK Then
-            MyBase.Grid.Model(rowIndex, colIndex).[Text] = ddForm.GetValuesToString()
+            MyBase.Grid.Model(rowIndex, colIndex).Text = ddForm.GetValuesToString()
             Dim range As GridRangeInfo = GridRangeInfo.Cells(rowIndex, colIndex, rowIndex, colIndex)
             MyBase.Grid.RefreshRange(range)
         End If

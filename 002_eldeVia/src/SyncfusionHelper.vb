@@ -51,12 +51,10 @@ Public Class SyncfusionHelper
     Private mPrintLicensa As String = String.Empty
 
 
-    Private Sub GGC_DrawGridPrintHeader(sender As [Object], e As Global.Syncfusion.GridHelperClasses.GridPrintHeaderFooterTemplateArgs)
+    Private Sub GGC_DrawGridPrintHeader(sender As Object, e As Global.Syncfusion.GridHelperClasses.GridPrintHeaderFooterTemplateArgs)
 
         Try
             Dim bounds As Rectangle = e.DrawRectangle
-            Dim sizeS As New SizeF(CSng(bounds.Width / 3D), CSng(bounds.Height * 0.8F))
-            Dim pointS As New PointF((e.DrawRectangle.Width - sizeS.Width) - 20, bounds.Y + 5)
             Dim MyFontBrush As New SolidBrush(Color.FromArgb(44, 71, 120))
             Dim MyFontTitle As New Font("Helvetica", 20, FontStyle.Bold)
             Dim DrawTitle As New StringFormat()
@@ -64,7 +62,7 @@ Public Class SyncfusionHelper
             DrawTitle.LineAlignment = StringAlignment.Near
             If mPrintTitulo.Length > 0 Then
                 ' Title is drawn 20 px in from the header's top-left corner.
-                e.Graphics.DrawString(mPrintTitulo, MyFontTitle, MyFontBrush, New RectangleF(bounds.Location.X + 20, bounds.Location.Y + 20, e.DrawRectangle.Width, CSng(e.DrawRectangle.Height)), DrawTitle)
+                e.Graphics.DrawString(mPrintTitulo, MyFontTitle, MyFontBrush, New RectangleF(bounds.Location.X + 20, bounds.Location.Y + 20, e.DrawRectangle.Width, e.DrawRectangle.Height), DrawTitle)
             End If
 
             Dim printPen As New Pen(Color.DarkBlue, 0.8F)
@@ -84,30 +82,30 @@ Public Class SyncfusionHelper
         End Try
     End Sub
 
-    Private Sub GGC_DrawGridPrintFooter(sender As [Object], e As Global.Syncfusion.GridHelperClasses.GridPrintHeaderFooterTemplateArgs)
+    Private Sub GGC_DrawGridPrintFooter(sender As Object, e As Global.Syncfusion.GridHelperClasses.GridPrintHeaderFooterTemplateArgs)
         Try
             Dim bounds As Rectangle = e.DrawRectangle
 
             'draw text with the page number is drawed 
-            Dim formatStyle__1 As New StringFormat()
-            formatStyle__1.LineAlignment = StringAlignment.Center
-            formatStyle__1.Alignment = StringAlignment.Center
+            Dim formatStyle As New StringFormat()
+            formatStyle.LineAlignment = StringAlignment.Center
+            formatStyle.Alignment = StringAlignment.Center
 
 
             Dim MyFontDef As New Font("Helvetica", 8)
             Dim MyStandardBrush As New SolidBrush(Color.Black)
 
             If (mPrintLicensa.Length > 0) Then
-                e.Graphics.DrawString(mPrintLicensa, MyFontDef, MyStandardBrush, Global.Syncfusion.Windows.Forms.Grid.GridUtil.CenterPoint(bounds), formatStyle__1)
+                e.Graphics.DrawString(mPrintLicensa, MyFontDef, MyStandardBrush, Global.Syncfusion.Windows.Forms.Grid.GridUtil.CenterPoint(bounds), formatStyle)
             End If
 
             ' The same format is switched to Far so the page text ends at the point: its right
             ' edge is 100 px and its bottom edge 20 px inside the footer.
-            formatStyle__1.LineAlignment = StringAlignment.Far
-            formatStyle__1.Alignment = StringAlignment.Far
-            e.Graphics.DrawString(String.Format("pag. {0} of {1}", e.PageNumber, e.PageCount), MyFontDef, MyStandardBrush, New Point(bounds.Right - 100, bounds.Bottom - 20), formatStyle__1)
+            formatStyle.LineAlignment = StringAlignment.Far
+            formatStyle.Alignment = StringAlignment.Far
+            e.Graphics.DrawString(String.Format("pag. {0} of {1}", e.PageNumber, e.PageCount), MyFontDef, MyStandardBrush, New Point(bounds.Right - 100, bounds.Bottom - 20), formatStyle)
 
-            formatStyle__1.Dispose()
+            formatStyle.Dispose()
             MyFontDef.Dispose()
             MyStandardBrush.Dispose()
         Catch ex As Exception

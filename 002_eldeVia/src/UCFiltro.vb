@@ -7,15 +7,15 @@ Public Class UCFiltro
     ''' Text box fills the control minus the button and a 3 px gap on each side: 377 - 21 - 6 = 350
     ''' wide from left 3, ending 3 px before the button at 356.
     ''' </summary>
-    Public Sub Updatemos(ByVal n As String, ByVal x As GridTableCellViewStyleInfoIdentity)
+    Public Sub Updatemos(ByVal texto As String, ByVal identidade As GridTableCellViewStyleInfoIdentity)
         TextBox1.Left = 3
         TextBox1.Top = 4
         TextBox1.SelectionStart = 0
         TextBox1.SelectionLength = 0
         TextBox1.Width = (MyBase.Width) - ButtonAdv1.Width - 6
-        TextBox1.Text = n
+        TextBox1.Text = texto
         ' Leave writes back through id, so this must run before the control can lose focus.
-        id = x
+        id = identidade
     End Sub
 
     Private Sub UCFiltro_Enter(sender As Object, e As EventArgs) Handles Me.Enter
@@ -54,7 +54,7 @@ Public Class FiltroCellModel
     End Sub
 
     Friend ddForm As FrmFiltro
-    Private Shared customControl_Renamed As UCFiltro
+    Private Shared customControl As UCFiltro
 
     Public Sub New(ByVal grid As Syncfusion.Windows.Forms.Grid.GridModel, ByVal ddForm As FrmFiltro)
         MyBase.New(grid)
