@@ -57,11 +57,9 @@ Public Class FrmViewLeituras
             Dim sDesde As String = Me.dtpDesde.Value.ToString("yyyy/MM/dd")
             Dim mSQL As String = "[DataHora] >= CONVERT(DATETIME, '" & sDesde & "', 102)"
             Dim myTable As DataTable = isiKernel2020.HelpDb.Pick5DocCabGenericGet(mSQL, "Pic_Id")
-            Dim dt3 As DataTable = SysOperationsCommandsGet()
-            Dim dt4 As DataTable = SysOperationsStatusGet()
-            Dim dt5 As DataTable = NextTiposTerceiroGet()
-            Dim dt6 As DataTable = LeiturasEstadoGet()
-            Dim dt7 As DataTable = LeiturasTipoMovimentoGet()
+            Dim tiposTerceiro As DataTable = NextTiposTerceiroGet()
+            Dim estados As DataTable = LeiturasEstadoGet()
+            Dim tiposMovimento As DataTable = LeiturasTipoMovimentoGet()
             ' The data source must be set before TableDescriptor.Columns is used. If a named
             ' column is not in the returned table, the rest of the setup is skipped and the error
             ' is shown.
@@ -76,7 +74,7 @@ Public Class FrmViewLeituras
             ' The combo shows the CommandText label for the stored code matched on CommandId. A
             ' code with no matching row has no label.
             gridGroupingControl1.TableDescriptor.Columns("Tpterc").Appearance.AnyRecordFieldCell.CellType = GridCellTypeName.ComboBox
-            gridGroupingControl1.TableDescriptor.Columns("Tpterc").Appearance.AnyRecordFieldCell.DataSource = dt5
+            gridGroupingControl1.TableDescriptor.Columns("Tpterc").Appearance.AnyRecordFieldCell.DataSource = tiposTerceiro
             gridGroupingControl1.TableDescriptor.Columns("Tpterc").Appearance.AnyRecordFieldCell.DisplayMember = "CommandText"
             gridGroupingControl1.TableDescriptor.Columns("Tpterc").Appearance.AnyRecordFieldCell.ValueMember = "CommandId"
             gridGroupingControl1.TableDescriptor.Columns("Tpterc").Appearance.AnyRecordFieldCell.ShowButtons = GridShowButtons.Show
@@ -92,7 +90,7 @@ Public Class FrmViewLeituras
             gridGroupingControl1.TableDescriptor.Columns("Estado").Appearance.AnyRecordFieldCell.HorizontalAlignment = GridHorizontalAlignment.Left
 
             gridGroupingControl1.TableDescriptor.Columns("Estado").Appearance.AnyRecordFieldCell.CellType = GridCellTypeName.ComboBox
-            gridGroupingControl1.TableDescriptor.Columns("Estado").Appearance.AnyRecordFieldCell.DataSource = dt6
+            gridGroupingControl1.TableDescriptor.Columns("Estado").Appearance.AnyRecordFieldCell.DataSource = estados
             gridGroupingControl1.TableDescriptor.Columns("Estado").Appearance.AnyRecordFieldCell.DisplayMember = "CommandText"
             gridGroupingControl1.TableDescriptor.Columns("Estado").Appearance.AnyRecordFieldCell.ValueMember = "CommandId"
             gridGroupingControl1.TableDescriptor.Columns("Estado").Appearance.AnyRecordFieldCell.ShowButtons = GridShowButtons.Show
@@ -113,7 +111,7 @@ Public Class FrmViewLeituras
             gridGroupingControl1.TableDescriptor.Columns("TpMov").Appearance.AnyRecordFieldCell.HorizontalAlignment = GridHorizontalAlignment.Left
 
             gridGroupingControl1.TableDescriptor.Columns("TpMov").Appearance.AnyRecordFieldCell.CellType = GridCellTypeName.ComboBox
-            gridGroupingControl1.TableDescriptor.Columns("TpMov").Appearance.AnyRecordFieldCell.DataSource = dt7
+            gridGroupingControl1.TableDescriptor.Columns("TpMov").Appearance.AnyRecordFieldCell.DataSource = tiposMovimento
             gridGroupingControl1.TableDescriptor.Columns("TpMov").Appearance.AnyRecordFieldCell.DisplayMember = "CommandText"
             gridGroupingControl1.TableDescriptor.Columns("TpMov").Appearance.AnyRecordFieldCell.ValueMember = "CommandId"
             gridGroupingControl1.TableDescriptor.Columns("TpMov").Appearance.AnyRecordFieldCell.ShowButtons = GridShowButtons.Show
@@ -156,21 +154,6 @@ Public Class FrmViewLeituras
     ''' Each lookup table has the same two columns: CommandId holds the stored code and CommandText
     ''' holds the label shown.
     ''' </summary>
-    Private Function SysOperationsCommandsGet() As DataTable
-        Dim dt As New DataTable
-        dt.Columns.Add("CommandId", GetType(Integer))
-        dt.Columns.Add("CommandText", GetType(String))
-
-        dt.Rows.Add(140, "140-Cliente-Inserção")
-        dt.Rows.Add(141, "141-Cliente-Alteração")
-        dt.Rows.Add(142, "142-Cliente-Leitura")
-        dt.Rows.Add(143, "143-Documento-Inserção")
-        dt.Rows.Add(144, "144-Documento-Alteração")
-        dt.Rows.Add(145, "145-Documento-Remoção")
-        dt.Rows.Add(146, "146-Documento-Leitura")
-        Return dt
-
-    End Function
     Private Function NextTiposTerceiroGet() As DataTable
         Dim dt As New DataTable
         dt.Columns.Add("CommandId", GetType(Integer))
@@ -204,17 +187,6 @@ Public Class FrmViewLeituras
         dt.Rows.Add("T", "T-Transferência")
         dt.Rows.Add("I", "I-Inventário")
         dt.Rows.Add("A", "A-Acerto Inventário")
-        Return dt
-    End Function
-
-    Private Function SysOperationsStatusGet() As DataTable
-        Dim dt As New DataTable
-        dt.Columns.Add("CommandId", GetType(Integer))
-        dt.Columns.Add("CommandText", GetType(String))
-
-        dt.Rows.Add(0, "0-Não processada")
-        dt.Rows.Add(1, "1-Emprocessamento")
-        dt.Rows.Add(2, "2-Processada")
         Return dt
     End Function
 

@@ -174,9 +174,7 @@ Public Class FrmViewOperacoes
                     ' Each record is deleted with its own call. If an exception occurs, the loop
                     ' stops, earlier deletions remain, and the grid is not rebuilt.
                     For Each rec In gridGroupingControl1.Table.SelectedRecords
-                        Dim _par = rec.Record.GetValue("Id")
-
-                        Int32.TryParse(_par.ToString, id)
+                        Int32.TryParse(rec.Record.GetValue("Id").ToString, id)
                         isiKernel2020.HelpDb.ServiceOperationDeleteById(id)
                     Next
 
