@@ -1,6 +1,6 @@
 Imports isiKernel2020
 Public Class FrmConfigApi100C
-    Private Const SageConf_Bisiness_win = "Business.win"
+    Private Const SageConf_Business_win = "Business.win"
     Private Const SageConf_100c_win = "100c.win"
     Dim mloading As Boolean = False
     Private mConfigFile As String = String.Empty
@@ -151,7 +151,7 @@ Public Class FrmConfigApi100C
             XGCOApi = New quaveTo2020Connector.BaseXGCOApi
             If FileExists(SageDirectory & SageConf_100c_win) Then
                 XGCOApi.VersaoGestaoEmpresarial = quaveTo2020Connector.BaseXGCOApi.VersoesGestaoEmpresarial.Ver100c
-            ElseIf FileExists(SageDirectory & SageConf_Bisiness_win) Then
+            ElseIf FileExists(SageDirectory & SageConf_Business_win) Then
                 XGCOApi.VersaoGestaoEmpresarial = quaveTo2020Connector.BaseXGCOApi.VersoesGestaoEmpresarial.BusinessERM
             End If
             rR = XGCOApi.Inicializar(Me.txtPercWinNxt.Text, Me.txtPercLogNxt.Text, Me.txtEmpNxt.Text, Me.txtUsrNxt.Text, Me.txtPwdNxt.Text, Me.txtUsrNxt.Text, Me.txtPwdNxt.Text)
