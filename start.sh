@@ -13,5 +13,5 @@ user=$(id -un)
 printf "INSERT INTO [velvovo_SysUser] ([User]) SELECT '%s' WHERE NOT EXISTS (SELECT 1 FROM [velvovo_SysUser] WHERE [User] = '%s')\n" "${user//\'/\'\'}" "${user//\'/\'\'}" > data/adduser.sql
 # The program creates the users table at its first start; the user is added once it stands.
 ( for i in $(seq 60); do dotnet stubs/SqlServer/bin/out/SqlServer.dll --folder data --user sa --password dalleNo2020 --database dalleNo --script data/adduser.sql 2>/dev/null && break; sleep 1; done ) &
-cd 001_dalleNo/src/bin/Debug/net48
+cd dalleNo/bin/Debug/net48
 if [ -n "${DISPLAY:-}" ]; then MONO_IOMAP=all mono dalleNo.exe; else MONO_IOMAP=all xvfb-run -a -s "-screen 0 1600x900x24" mono dalleNo.exe; fi
